@@ -75,7 +75,7 @@ Public Class E0_MenuF
         '　T200の存在確認　有→内部の「出荷データから作成」或いは「Tera計算.accdbにアタッチ」　　無→作成の準備未設定
         '　表示事例　T200存在→内部の「出荷データ」から作成　　T200無し→ 作成の準備未設定　、通常有り得ない
         'OLEDB接続でテーブル一覧取得
-        Dim dbPath As String = K1.Tera計算DataPath & "\EIQ分析AI化\EIQ_AIモデル.accdb"
+        Dim dbPath As String = IO.Path.Combine(K1.Tera計算DataPath, "EIQ分析AI化", "EIQ_AIモデル.accdb")
         ' This needs the ACE OLE DB 12.0 provider. Without it, Open throws and the Catch reports
         ' it.
         Dim connectionString As String = $"Provider=Microsoft.ACE.OLEDB.12.0;Data Source={dbPath};"

@@ -98,8 +98,8 @@ Public Class E1B_データ前処理F
     ''' When an import fails, that table is retried through テーブルアタッチ.
     ''' </summary>
     Private Sub テーブルアタッチ複数(tables As IEnumerable(Of String))
-        Dim sourceDbPath As String = K1.Tera計算DataPath & "\Tera計算.accdb"
-        Dim targetDbPath As String = K1.Tera計算DataPath & "\EIQ分析AI化\EIQ_AIモデル.accdb"
+        Dim sourceDbPath As String = Path.Combine(K1.Tera計算DataPath, "Tera計算.accdb")
+        Dim targetDbPath As String = Path.Combine(K1.Tera計算DataPath, "EIQ分析AI化", "EIQ_AIモデル.accdb")
 
         Dim accApp As Microsoft.Office.Interop.Access.Application = Nothing
 
@@ -212,8 +212,8 @@ Public Class E1B_データ前処理F
     ''' </summary>
     Private Sub テーブルアタッチ1(Mytebl As String)
 
-        Dim sourceDbPath As String = K1.Tera計算DataPath & "\Tera計算.accdb"
-        Dim targetDbPath As String = K1.Tera計算DataPath & "\EIQ分析AI化\EIQ_AIモデル.accdb"
+        Dim sourceDbPath As String = Path.Combine(K1.Tera計算DataPath, "Tera計算.accdb")
+        Dim targetDbPath As String = Path.Combine(K1.Tera計算DataPath, "EIQ分析AI化", "EIQ_AIモデル.accdb")
         Dim tableName As String = Mytebl
 
         Dim accApp As New Microsoft.Office.Interop.Access.Application()

@@ -254,9 +254,9 @@ Public Class E3_モデルデータ作成F
     ' - 処理: テーブル存在チェック、レコード数取得、データロード、Dgv設定
     Private Sub T500_データモデル表示()
         ' The name starts with a separator, so K1.Tera計算DataPath is joined without adding one.
-        Const ModelDbName As String = "\EIQ分析AI化\EIQ_AIモデル.accdb" ' モデルDB
+        Const ModelDbName As String = "EIQ_AIモデル.accdb" ' モデルDB
 
-        Dim modelDbPath As String = K1.Tera計算DataPath & ModelDbName        ' EIQ_AIモデル.accdb のフルパス
+        Dim modelDbPath As String = IO.Path.Combine(K1.Tera計算DataPath, "EIQ分析AI化", ModelDbName)        ' EIQ_AIモデル.accdb のフルパス
         Dim modelConnectionString As String = $"Provider=Microsoft.ACE.OLEDB.12.0;Data Source={modelDbPath};"
 
         Try
@@ -362,14 +362,14 @@ Public Class E3_モデルデータ作成F
     ' Tera計算DataPath\EIQ分析AI化 にUTF8で「データモデル.csv」を出力する。
     '--------------------------------------------------------------------------
     Private Sub データモデル_csv作成()
-        Const ModelDbName As String = "\EIQ分析AI化\EIQ_AIモデル.accdb"
+        Const ModelDbName As String = "EIQ_AIモデル.accdb"
 
-        Dim modelDbPath As String = K1.Tera計算DataPath & ModelDbName
+        Dim modelDbPath As String = IO.Path.Combine(K1.Tera計算DataPath, "EIQ分析AI化", ModelDbName)
         Dim modelConnectionString As String = $"Provider=Microsoft.ACE.OLEDB.12.0;Data Source={modelDbPath};"
 
         Try
             ' 出力先フォルダ（必要なら作成）
-            Dim outputFolder As String = K1.Tera計算DataPath & "\EIQ分析AI化"
+            Dim outputFolder As String = IO.Path.Combine(K1.Tera計算DataPath, "EIQ分析AI化")
             If Not System.IO.Directory.Exists(outputFolder) Then
                 System.IO.Directory.CreateDirectory(outputFolder)
             End If

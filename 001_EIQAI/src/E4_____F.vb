@@ -37,7 +37,7 @@ Public Class E4_機械学習F
             ' Seed 0 fixes ML.NET randomness, so training the same CSV again gives the same
             ' models.
             mlContext = New MLContext(0)
-            modelFolder = Tera計算DataPath & "\EIQ分析AI化\Models"
+            modelFolder = Path.Combine(Tera計算DataPath, "EIQ分析AI化", "Models")
             trainedModels = New Dictionary(Of String, ITransformer)()
 
             If Not Directory.Exists(modelFolder) Then
@@ -130,7 +130,7 @@ Public Class E4_機械学習F
     ''' </summary>
     Private Sub データモデル読込()
         Try
-            Dim modelDataPath As String = Tera計算DataPath & "\EIQ分析AI化\データモデル.csv"
+            Dim modelDataPath As String = Path.Combine(Tera計算DataPath, "EIQ分析AI化", "データモデル.csv")
 
             ' CSVファイルの存在確認
             If Not File.Exists(modelDataPath) Then
@@ -161,7 +161,7 @@ Public Class E4_機械学習F
     ''' </summary>
     Private Sub 機械学習実行()
         Try
-            Dim modelDataPath As String = Tera計算DataPath & "\EIQ分析AI化\データモデル.csv"
+            Dim modelDataPath As String = Path.Combine(Tera計算DataPath, "EIQ分析AI化", "データモデル.csv")
 
             If Not File.Exists(modelDataPath) Then
                 MsgBox("データモデル.csvが見つかりません。", MsgBoxStyle.Exclamation, "ファイル未検出")
@@ -510,7 +510,7 @@ Public Class E4_機械学習F
                 Exit Sub
             End If
 
-            Dim exportPath As String = Tera計算DataPath & "\EIQ分析AI化\予測結果.csv"
+            Dim exportPath As String = Path.Combine(Tera計算DataPath, "EIQ分析AI化", "予測結果.csv")
 
             ' Export reads back the DataTable bound in 予測結果表示. It therefore writes the grid text
             ' as formatted, not the raw Single values.

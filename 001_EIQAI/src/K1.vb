@@ -148,9 +148,9 @@ Module K1
         ' All derived paths hang off the single folder found above, e.g.
         ' C:\Tera計算Data\EIQ分析AI化\EIQ_AIモデル.accdb. MyDB therefore sits in the subfolder that
         ' EIQ分析AI化フォルダー作成 creates.
-        VellerelDB = Tera計算DataPath + "\" + "Tera計算.accdb"
-        MyDB = Tera計算DataPath + "\" + "EIQ分析AI化\EIQ_AIモデル.accdb"
-        ShippingExcel = Tera計算DataPath + "\出荷データ.xlsx"
+        VellerelDB = IO.Path.Combine(Tera計算DataPath, "Tera計算.accdb")
+        MyDB = IO.Path.Combine(Tera計算DataPath, "EIQ分析AI化", "EIQ_AIモデル.accdb")
+        ShippingExcel = IO.Path.Combine(Tera計算DataPath, "出荷データ.xlsx")
         ShippingSheet = "sheet1"
     End Sub
 
@@ -167,7 +167,7 @@ Module K1
         path = Tera計算DataPath
         '目的フォルダー確認作成
         If Strings.Right(path, 1) <> "\" Then
-            path = path & "\" & folderName
+            path = IO.Path.Combine(path, folderName)
         Else
             path = path & folderName
         End If

@@ -180,11 +180,11 @@ Module EiqAnalysisState
             End
         End If
         '【Tera計算Data】フォルダー直下
-        Dat保存Path = Tera計算DataPath & "\EIQ分析AI化"
+        Dat保存Path = Path.Combine(Tera計算DataPath, "EIQ分析AI化")
         ' For example, with the folder on D this gives D:\Tera計算Data\EIQ分析AI化\EIQ_AIモデル.accdb.
         ' Every database routine in this module depends on this sub running first.
-        MyDB = Dat保存Path & "\EIQ_AIモデル.accdb"
-        ShippingExcel = Tera計算DataPath & "\出荷データ.xlsx"
+        MyDB = Path.Combine(Dat保存Path, "EIQ_AIモデル.accdb")
+        ShippingExcel = Path.Combine(Tera計算DataPath, "出荷データ.xlsx")
         ShippingSheet = "sheet1"
     End Sub
     Public Sub EIQ分析AI化フォルダー作成()

@@ -348,7 +348,7 @@ Partial Public Class PrineVanFrom
 
         ' MyDB must be set before Access最適化 and before any query, because every DB method here
         ' reads it.
-        EiqAnalysisState.MyDB = EiqAnalysisState.Dat保存Path + "\" + "EIQ_AIモデル.accdb"
+        EiqAnalysisState.MyDB = Path.Combine(EiqAnalysisState.Dat保存Path, "EIQ_AIモデル.accdb")
 
         Dim Com As Integer = 500 'バグ対策で500件毎にデータの削除箇所作成
         手集計1.Access最適化(EiqAnalysisState.MyDB, Com)

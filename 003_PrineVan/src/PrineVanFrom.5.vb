@@ -72,7 +72,7 @@ Partial Public Class PrineVanFrom
     ''' 保存フォルダ内の全*.zipモデルを読込・キャッシュ
     ''' </summary>
     Private Sub 学習済モデル読込()
-        modelFolder = EiqAnalysisState.Dat保存Path & "\Models"
+        modelFolder = Path.Combine(EiqAnalysisState.Dat保存Path, "Models")
         Try
             ' The cache is cleared before the folder checks. A reload that finds no folder or no
             ' files leaves zero models, and 予測実行 then refuses to run.
@@ -252,7 +252,7 @@ Partial Public Class PrineVanFrom
 
             ' This cast depends on DataSource being the DataTable set in 予測結果表示. Any other type
             ' throws, and the Catch below reports it.
-            dt = CType(AI予測データDgv.DataSource, Data.DataTable)
+            dt = CType(AI予測データDgv.DataSource, System.Data.DataTable)
             Using writer As New StreamWriter(filepath, False, System.Text.Encoding.UTF8)
                 ' Lines starting with # record the inputs ahead of the column header line.
                 writer.WriteLine($"# 出荷先数,{出荷先数Tb.Text}")
