@@ -33,8 +33,7 @@ Namespace AccessStandIn
             Dim cn As New SqliteConnection("Data Source=" & path & ";Version=3")
             cn.Open()
             Using cmd = cn.CreateCommand()
-                ' Readers and writers on different connections must not block each other, as in Jet.
-                cmd.CommandText = "PRAGMA journal_mode=WAL; PRAGMA busy_timeout=10000; PRAGMA legacy_alter_table=ON"
+                cmd.CommandText = "PRAGMA busy_timeout=10000; PRAGMA legacy_alter_table=ON"
                 cmd.ExecuteNonQuery()
             End Using
             Return cn
@@ -51,7 +50,11 @@ Namespace AccessStandIn
                 If File.Exists(path & extra) Then File.Delete(path & extra)
             Next
             File.WriteAllBytes(path, New Byte() {})
-            OpenFile(path).Dispose()
+            Using cn = OpenFile(path), cmd = cn.CreateCommand()
+                ' Readers and writers on different connections must not block each other, as in Jet.
+                cmd.CommandText = "PRAGMA journal_mode=WAL"
+                cmd.ExecuteNonQuery()
+            End Using
         End Sub
 
         ''' <summary>Writes a compacted copy of the source database to the target (JRO, DAO).</summary>

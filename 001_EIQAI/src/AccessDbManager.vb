@@ -670,7 +670,7 @@ Module AccessDbManager
 
         Try
 
-            cat = CType(Activator.CreateInstance(Type.GetTypeFromCLSID(New Guid("00000602-0000-0010-8000-00AA006D2EA4"))), ADOX.Catalog)
+            cat = New ADOX.Catalog()
             cat.ActiveConnection = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & K1.MyDB & ";"
 
             Dim i As Integer = 0
