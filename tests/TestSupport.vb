@@ -3,7 +3,10 @@
 Imports System.IO
 Imports System.IO.Compression
 Imports System.Threading
+Imports Xunit
 Imports Mono.Data.Sqlite
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 Public Module TestSupport
 
