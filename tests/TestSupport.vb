@@ -28,6 +28,13 @@ Public Module TestSupport
         Directory.CreateDirectory(dir)
         Environment.CurrentDirectory = dir
         If withDataFolder Then Directory.CreateDirectory(DataFolder)
+        OnUi(Sub()
+                 For Each f In Application.OpenForms.Cast(Of Form)().ToList()
+                     f.Dispose()
+                 Next
+             End Sub)
+        Messages.Clear()
+        Answers.Clear()
         Return dir
     End Function
 
@@ -163,6 +170,51 @@ Public Module TestSupport
                  button.PerformClick()
                  Application.DoEvents()
              End Sub)
+    End Sub
+
+End Module
+
+Public Module ChildProcess
+
+    ''' <summary>The path of a program built beside the tests.</summary>
+    Public Function Program(name As String) As String
+        Return Path.Combine(AppDomain.CurrentDomain.BaseDirectory, name)
+    End Function
+
+    Public Function Xdotool(args As String) As String
+        Using p = Process.Start(New ProcessStartInfo("timeout", "20 xdotool " & args) With {.UseShellExecute = False, .RedirectStandardOutput = True})
+            Dim output = p.StandardOutput.ReadToEnd()
+            p.WaitForExit()
+            Return output.Trim()
+        End Using
+    End Function
+
+    ''' <summary>Starts a program under mono in the current directory and waits for a window whose title
+    ''' fits the pattern (xdotool matches only ASCII in patterns).</summary>
+    Public Function StartProgram(name As String, title As String) As Process
+        Dim p = Process.Start(New ProcessStartInfo("mono", """" & Program(name) & """") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        Assert.NotEqual("", Xdotool($"search --sync --onlyvisible --name ""{title}"""))
+        Thread.Sleep(1000)
+        Return p
+    End Function
+
+    ''' <summary>Clicks at a point given in the designer's coordinates of a form of the designer's client size.</summary>
+    Public Sub ClickAt(title As String, design As Drawing.Size, x As Integer, y As Integer)
+        Dim window = Xdotool($"search --onlyvisible --name ""{title}""").Split(ChrW(10)).First()
+        Dim size = Text.RegularExpressions.Regex.Match(Xdotool($"getwindowgeometry {window}"), "Geometry: (\d+)x(\d+)")
+        Xdotool($"mousemove --window {window} {x * CInt(size.Groups(1).Value) \ design.Width} {y * CInt(size.Groups(2).Value) \ design.Height} click 1")
+    End Sub
+
+    ''' <summary>Asserts that the program shows a message box of that title and ends once it is answered.</summary>
+    Public Sub AssertEndsAfterMessage(p As Process, messageTitle As String)
+        Try
+            Assert.NotEqual("", Xdotool($"search --sync --onlyvisible --name ""^{messageTitle}$"""))
+            Assert.False(p.HasExited)
+            Xdotool("key Return")
+            Assert.True(p.WaitForExit(10000))
+        Finally
+            If Not p.HasExited Then p.Kill()
+        End Try
     End Sub
 
 End Module

@@ -20,3 +20,24 @@ Public Class E1ATests
     End Sub
 
 End Class
+
+Public Class E0Tests
+
+    <Fact>
+    Public Sub Start_creates_EIQ分析AI化_and_says_the_database_does_not_exist()
+        NewWorkDir()
+        Dim f = Show(Of E0_MenuF)()
+        Assert.True(Directory.Exists(Path.Combine(DataFolder, "EIQ分析AI化")))
+        Assert.Contains("「EIQ分析AI化」フォルダを作成しました。", Messages)
+        Assert.StartsWith("EIQ_AIモデル.accdb が存在しません。", f.Accdbの状況Tb.Text)
+    End Sub
+
+    <Fact>
+    Public Sub Without_the_data_folder_it_says_so_and_ends()
+        NewWorkDir(withDataFolder:=False)
+        Using p = Process.Start(New ProcessStartInfo("mono", """" & Program("EIQAI.exe") & """") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+            AssertEndsAfterMessage(p, "EIQAI")
+        End Using
+    End Sub
+
+End Class
