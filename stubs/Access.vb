@@ -116,6 +116,7 @@ Namespace Microsoft.Office.Interop.Access
                                     Optional ObjectType As AcObjectType = AcObjectType.acTable, Optional Source As Object = Nothing,
                                     Optional Destination As Object = Nothing, Optional StructureOnly As Object = Nothing,
                                     Optional StoreLogin As Object = Nothing)
+            If Not File.Exists(CStr(DatabaseName)) Then Throw New COMException($"Could not find file '{DatabaseName}'.")
             Using cn = AceEngine.OpenFile(app.Path)
                 AceEngine.Execute(cn, Nothing, "ATTACH DATABASE ? AS __src", {CObj(CStr(DatabaseName))})
                 Try

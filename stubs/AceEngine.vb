@@ -288,6 +288,7 @@ Namespace AccessStandIn
             If inAt > 0 AndAlso TopLevel(toks, "FROM") > 0 Then
                 Dim fileTok = toks.Skip(inAt + 1).First(Function(t) t.Kind <> Kind.Space)
                 If fileTok.Kind = Kind.Str Then
+                    If Not File.Exists(fileTok.Raw) Then Throw New FileNotFoundException($"Could not find file '{fileTok.Raw}'.", fileTok.Raw)
                     before.Add("ATTACH DATABASE " & fileTok.Text & " AS __in")
                     after.Add("DETACH DATABASE __in")
                     Dim nameAt = inAt - 1

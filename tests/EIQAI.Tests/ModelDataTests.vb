@@ -4,7 +4,7 @@ Imports EIQ_AIモデル作成
 ''' <summary>E0's status, E2's grid and E3's model data, on a model database that E1A built.</summary>
 Public Class ModelDataTests
 
-    Private Shared Sub BuildWithE1A()
+    Friend Shared Sub BuildWithE1A()
         NewWorkDir()
         WriteShipments(Path.Combine(DataFolder, "出荷データ.xlsx"))
         Directory.CreateDirectory(Path.Combine(DataFolder, "EIQ分析AI化"))
