@@ -260,7 +260,7 @@ Partial Public Class PrineVanFrom
                 writer.WriteLine("# ---,")
                 writer.WriteLine("項目,予測値")
                 For Each row As DataRow In dt.Rows
-                    writer.WriteLine($"{row(0)},{row(1)}")
+                    writer.WriteLine($"{row(0)},""{row(1)}""")
                 Next
             End Using
             MsgBox($"予測結果をエクスポートしました。{vbCrLf}保存先: {filepath}", MsgBoxStyle.Information, "エクスポート完了")
