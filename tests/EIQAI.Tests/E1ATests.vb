@@ -35,7 +35,7 @@ Public Class E0Tests
     <Fact>
     Public Sub Without_the_data_folder_it_says_so_and_ends()
         NewWorkDir(withDataFolder:=False)
-        Using p = Process.Start(New ProcessStartInfo("mono", """" & Program("EIQAI.exe") & """") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        Using p = StartProgram("EIQAI.exe", "^EIQAI$")
             AssertEndsAfterMessage(p, "EIQAI")
         End Using
     End Sub

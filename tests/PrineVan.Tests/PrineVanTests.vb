@@ -14,7 +14,7 @@ Public Class PrineVanTests
     <Fact>
     Public Sub Without_the_data_folder_it_says_so_and_ends()
         NewWorkDir(withDataFolder:=False)
-        Using p = Process.Start(New ProcessStartInfo("mono", """" & Program("PrineVan.exe") & """") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        Using p = StartProgram("PrineVan.exe", "^PrineVan$")
             AssertEndsAfterMessage(p, "PrineVan")
         End Using
     End Sub
