@@ -253,7 +253,7 @@ Public Class E3_モデルデータ作成F
     ' - テーブル: T500_データモデル
     ' - 処理: テーブル存在チェック、レコード数取得、データロード、Dgv設定
     Private Sub T500_データモデル表示()
-        ' The name starts with a separator, so K1.Tera計算DataPath is joined without adding one.
+        ' The folder and the file name are joined to K1.Tera計算DataPath with Path.Combine.
         Const ModelDbName As String = "EIQ_AIモデル.accdb" ' モデルDB
 
         Dim modelDbPath As String = IO.Path.Combine(K1.Tera計算DataPath, "EIQ分析AI化", ModelDbName)        ' EIQ_AIモデル.accdb のフルパス
