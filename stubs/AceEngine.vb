@@ -30,7 +30,8 @@ Namespace AccessStandIn
                 Next
                 registered = True
             End If
-            Dim cn As New SqliteConnection("Data Source=" & path & ";Version=3")
+            ' Readers and writers on different connections must not block each other, as in Jet.
+            Dim cn As New SqliteConnection("Data Source=" & path & ";Version=3;Journal Mode=WAL")
             cn.Open()
             Using cmd = cn.CreateCommand()
                 cmd.CommandText = "PRAGMA busy_timeout=10000; PRAGMA legacy_alter_table=ON"
@@ -50,11 +51,7 @@ Namespace AccessStandIn
                 If File.Exists(path & extra) Then File.Delete(path & extra)
             Next
             File.WriteAllBytes(path, New Byte() {})
-            Using cn = OpenFile(path), cmd = cn.CreateCommand()
-                ' Readers and writers on different connections must not block each other, as in Jet.
-                cmd.CommandText = "PRAGMA journal_mode=WAL"
-                cmd.ExecuteNonQuery()
-            End Using
+            OpenFile(path).Dispose()
         End Sub
 
         ''' <summary>Writes a compacted copy of the source database to the target (JRO, DAO).</summary>
@@ -64,6 +61,7 @@ Namespace AccessStandIn
                 cmd.Parameters.AddWithValue("@target", target)
                 cmd.ExecuteNonQuery()
             End Using
+            OpenFile(target).Dispose()
         End Sub
 
         ''' <summary>Names of the tables ("TABLE") or views ("VIEW") in creation order.</summary>

@@ -81,7 +81,7 @@ Public Module TestSupport
 
     ''' <summary>Runs the first value of a query on a database file.</summary>
     Public Function Scalar(db As String, sql As String) As Object
-        Using cn As New SqliteConnection("Data Source=" & db), cmd = cn.CreateCommand()
+        Using cn As New SqliteConnection("Data Source=" & db & ";Journal Mode=WAL"), cmd = cn.CreateCommand()
             cn.Open()
             cmd.CommandText = sql
             Return cmd.ExecuteScalar()
@@ -90,7 +90,7 @@ Public Module TestSupport
 
     Public Function Tables(db As String) As List(Of String)
         Dim names As New List(Of String)
-        Using cn As New SqliteConnection("Data Source=" & db), cmd = cn.CreateCommand()
+        Using cn As New SqliteConnection("Data Source=" & db & ";Journal Mode=WAL"), cmd = cn.CreateCommand()
             cn.Open()
             cmd.CommandText = "SELECT name FROM sqlite_master WHERE type='table'"
             Using r = cmd.ExecuteReader()

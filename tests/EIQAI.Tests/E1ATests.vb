@@ -33,6 +33,22 @@ Public Class E0Tests
     End Sub
 
     <Fact>
+    Public Sub Compaction_writes_a_compacted_copy_in_place_of_the_database()
+        NewWorkDir()
+        K1.MyDB = Path.Combine(DataFolder, "test.accdb")
+        OnUi(Sub()
+                 AccessDbManager.Db新規作成(K1.MyDB)
+                 AccessDbManager.SQL実行("CREATE TABLE T (a INT)")
+                 AccessDbManager.SQL実行("INSERT INTO T VALUES (7)")
+                 AccessDbManager.Access最適化(K1.MyDB, 0)
+             End Sub)
+        Assert.Empty(Messages)
+        Assert.False(File.Exists(K1.MyDB & ".tmp"))
+        Assert.Equal(2, File.ReadAllBytes(K1.MyDB)(18))  ' the write-ahead log stays on
+        Assert.Equal(7L, CLng(Scalar(K1.MyDB, "SELECT a FROM T")))
+    End Sub
+
+    <Fact>
     Public Sub Without_the_data_folder_it_says_so_and_ends()
         NewWorkDir(withDataFolder:=False)
         Using p = StartProgram("EIQAI.exe", "^EIQAI$")
