@@ -146,9 +146,7 @@ Namespace Global.System.Data.OleDb
                 Case OleDbType.Double, OleDbType.Single, OleDbType.Currency, OleDbType.Decimal : Return CDbl(Value)
                 Case OleDbType.Integer, OleDbType.SmallInt : Return CInt(Value)
                 Case OleDbType.BigInt : Return CLng(Value)
-                Case OleDbType.VarChar, OleDbType.VarWChar, OleDbType.WChar, OleDbType.LongVarWChar
-                    If TypeOf Value Is String OrElse Size = 0 Then Return Value
-                    Return CStr(Value)
+                Case OleDbType.VarChar, OleDbType.VarWChar, OleDbType.WChar, OleDbType.LongVarWChar : Return CStr(Value)
             End Select
             Return Value
         End Function
