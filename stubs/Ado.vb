@@ -43,7 +43,7 @@ Namespace ADOX
     <ProgId("ADOX.Catalog")>
     Public Class Catalog
         Private path As String
-        Private tableList As Tables
+        Private tableList As Named(Of Table)
 
         ''' <summary>A connection string or an open ADODB.Connection.</summary>
         Public Property ActiveConnection As Object
@@ -64,11 +64,11 @@ Namespace ADOX
             Return Nothing
         End Function
 
-        Public ReadOnly Property Tables As Tables
+        Public ReadOnly Property Tables As Named(Of Table)
             Get
                 If tableList Is Nothing Then
                     Using cn = AceEngine.OpenFile(path)
-                        tableList = New Tables(AceEngine.ObjectNames(cn, "TABLE").Select(Function(n) New Table(path, n)))
+                        tableList = New Named(Of Table)(AceEngine.ObjectNames(cn, "TABLE").Select(Function(n) New Table(path, n)), Function(t) t.Name)
                     End Using
                 End If
                 Return tableList
@@ -112,13 +112,6 @@ Namespace ADOX
         End Property
     End Class
 
-    Public Class Tables
-        Inherits Named(Of Table)
-        Friend Sub New(items As IEnumerable(Of Table))
-            MyBase.New(items, Function(t) t.Name)
-        End Sub
-    End Class
-
     Public Class Table
         Private ReadOnly path As String
         Public ReadOnly Property Name As String
@@ -128,10 +121,10 @@ Namespace ADOX
             Me.Name = name
         End Sub
 
-        Public ReadOnly Property Columns As Columns
+        Public ReadOnly Property Columns As Named(Of Column)
             Get
                 Using cn = AceEngine.OpenFile(path)
-                    Return New Columns(AceEngine.Columns(cn, Name).Select(Function(c) New Column(path, Name, c.Key)))
+                    Return New Named(Of Column)(AceEngine.Columns(cn, Name).Select(Function(c) New Column(path, Name, c.Key)), Function(c) c.Name)
                 End Using
             End Get
         End Property
@@ -144,13 +137,6 @@ Namespace ADOX
                                        New [Property]("Jet OLEDB:Remote Table Name", "")})
             End Get
         End Property
-    End Class
-
-    Public Class Columns
-        Inherits Named(Of Column)
-        Friend Sub New(items As IEnumerable(Of Column))
-            MyBase.New(items, Function(c) c.Name)
-        End Sub
     End Class
 
     Public Class Column
