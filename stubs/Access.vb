@@ -9,20 +9,15 @@ Imports ExcelDataReader
 Namespace Microsoft.Office.Interop.Access
 
     Public Enum AcQuitOption
-        acQuitPrompt = 0
         acQuitSaveAll = 1
-        acQuitSaveNone = 2
     End Enum
 
     Public Enum AcObjectType
         acTable = 0
-        acQuery = 1
     End Enum
 
     Public Enum AcDataTransferType
         acImport = 0
-        acExport = 1
-        acLink = 2
     End Enum
 
     Public Enum AcSpreadSheetType

@@ -8,19 +8,9 @@ Imports Mono.Data.Sqlite
 Namespace Global.System.Data.OleDb
 
     Public Enum OleDbType
-        BigInt = 20
-        [Boolean] = 11
-        Currency = 6
-        [Date] = 7
-        [Decimal] = 14
         [Double] = 5
         [Integer] = 3
-        LongVarWChar = 203
-        [Single] = 4
-        SmallInt = 2
         VarChar = 200
-        VarWChar = 202
-        WChar = 130
     End Enum
 
     Public Class OleDbException
@@ -43,12 +33,6 @@ Namespace Global.System.Data.OleDb
             Me.ConnectionString = connectionString
         End Sub
 
-        Public ReadOnly Property State As ConnectionState
-            Get
-                Return If(Db Is Nothing, ConnectionState.Closed, ConnectionState.Open)
-            End Get
-        End Property
-
         Public Sub Open()
             Db = Run(Function() AceEngine.Open(ConnectionString))
         End Sub
@@ -63,7 +47,7 @@ Namespace Global.System.Data.OleDb
         End Sub
 
         Public Function BeginTransaction() As OleDbTransaction
-            Return New OleDbTransaction(Me, Db.BeginTransaction())
+            Return New OleDbTransaction(Db.BeginTransaction())
         End Function
 
         ''' <summary>The "Tables" schema: TABLE_NAME with TABLE_TYPE "TABLE" or "VIEW".</summary>
@@ -95,10 +79,8 @@ Namespace Global.System.Data.OleDb
     Public Class OleDbTransaction
         Implements IDisposable
         Friend ReadOnly Tx As SqliteTransaction
-        Public ReadOnly Property Connection As OleDbConnection
 
-        Friend Sub New(connection As OleDbConnection, tx As SqliteTransaction)
-            Me.Connection = connection
+        Friend Sub New(tx As SqliteTransaction)
             Me.Tx = tx
         End Sub
 
@@ -117,21 +99,12 @@ Namespace Global.System.Data.OleDb
 
     Public Class OleDbParameter
         Public Property ParameterName As String
-        Public Property OleDbType As OleDbType = OleDbType.VarWChar
-        Public Property Size As Integer
         Public Property Value As Object
+        Private ReadOnly type As OleDbType?   ' Nothing for AddWithValue: the value keeps its own type
 
-        Public Sub New()
-        End Sub
-
-        Public Sub New(name As String, type As OleDbType)
+        Public Sub New(name As String, type As OleDbType, Optional size As Integer = 0)
             ParameterName = name
-            OleDbType = type
-        End Sub
-
-        Public Sub New(name As String, type As OleDbType, size As Integer)
-            Me.New(name, type)
-            Me.Size = size
+            Me.type = type
         End Sub
 
         Public Sub New(name As String, value As Object)
@@ -142,11 +115,10 @@ Namespace Global.System.Data.OleDb
         ''' <summary>The value converted to the parameter's type, as OLE DB binds it.</summary>
         Friend Function Bound() As Object
             If Value Is Nothing OrElse IsDBNull(Value) Then Return DBNull.Value
-            Select Case OleDbType
-                Case OleDbType.Double, OleDbType.Single, OleDbType.Currency, OleDbType.Decimal : Return CDbl(Value)
-                Case OleDbType.Integer, OleDbType.SmallInt : Return CInt(Value)
-                Case OleDbType.BigInt : Return CLng(Value)
-                Case OleDbType.VarChar, OleDbType.VarWChar, OleDbType.WChar, OleDbType.LongVarWChar : Return CStr(Value)
+            Select Case type
+                Case OleDbType.Double : Return CDbl(Value)
+                Case OleDbType.Integer : Return CInt(Value)
+                Case OleDbType.VarChar : Return CStr(Value)
             End Select
             Return Value
         End Function
@@ -160,11 +132,7 @@ Namespace Global.System.Data.OleDb
             Return p
         End Function
 
-        Public Overloads Function Add(name As String, type As OleDbType) As OleDbParameter
-            Return Add(New OleDbParameter(name, type))
-        End Function
-
-        Public Overloads Function Add(name As String, type As OleDbType, size As Integer) As OleDbParameter
+        Public Overloads Function Add(name As String, type As OleDbType, Optional size As Integer = 0) As OleDbParameter
             Return Add(New OleDbParameter(name, type, size))
         End Function
 
@@ -193,11 +161,6 @@ Namespace Global.System.Data.OleDb
         Public Sub New(commandText As String, connection As OleDbConnection)
             Me.CommandText = commandText
             Me.Connection = connection
-        End Sub
-
-        Public Sub New(commandText As String, connection As OleDbConnection, transaction As OleDbTransaction)
-            Me.New(commandText, connection)
-            Me.Transaction = transaction
         End Sub
 
         Private Function Values() As List(Of Object)
@@ -250,26 +213,12 @@ Namespace Global.System.Data.OleDb
             End Get
         End Property
 
-        Public ReadOnly Property HasRows As Boolean
-            Get
-                Return r.HasRows
-            End Get
-        End Property
-
         Public Function GetName(i As Integer) As String
             Return r.GetName(i)
         End Function
 
-        Public Function GetOrdinal(name As String) As Integer
-            Return r.GetOrdinal(name)
-        End Function
-
         Public Function GetValue(i As Integer) As Object
             Return AceEngine.JetValue(r.GetValue(i))
-        End Function
-
-        Public Function IsDBNull(i As Integer) As Boolean
-            Return r.IsDBNull(i)
         End Function
 
         Default Public ReadOnly Property Item(i As Integer) As Object
