@@ -301,10 +301,11 @@ Public Class E3_モデルデータ作成F
                 da.Fill(dt)
 
                 ' --- 4) Dgv設定 ---
+                データモデルDgv.Visible = True                                ' 無事に表示
+                データモデルDgv.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.None
                 データモデルDgv.DataSource = dt                               'データソース設定
                 データモデルDgv.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.AllCells                    ' 全カラム幅を自動調整
 
-                データモデルDgv.Visible = True                                ' 無事に表示
                 データモデルDgv.Refresh()                                       ' 再描画を実行
                 Application.DoEvents()                                          ' UI更新を確実に実行
 

@@ -48,10 +48,10 @@ Public Class ModelDataTests
         Assert.Contains(Messages, Function(m) m.Contains("処理対象のレコードがありません"))
 
         OnUi(Sub() e3.データモデルDgv表示Rb.Checked = True)
-        Assert.True(e3.データモデルDgv.Visible)
-        ' Mono's DataGridView fails to lay out a grid bound while hidden with AllCells sizing, so
-        ' only the rows handed to the grid are checked here.
-        Assert.Equal(9, DirectCast(e3.データモデルDgv.DataSource, DataTable).Rows.Count)
+        Assert.True(e3.Visible AndAlso e3.データモデルDgv.Visible)
+        Assert.Equal(9, e3.データモデルDgv.Rows.Cast(Of DataGridViewRow)().Count(Function(r) Not r.IsNewRow))
+        OnUi(Sub() e3.データモデルDgv非表示Rb.Checked = True)
+        Assert.True(e3.Visible AndAlso Not e3.データモデルDgv.Visible)
     End Sub
 
     <Fact>

@@ -28,6 +28,14 @@ Public Class PrineVanTests
         Return f
     End Function
 
+    ''' <summary>Row 5 of a matrix grid is a real row holding 縦計 and the sums of rows 0 to 4.</summary>
+    Private Shared Sub AssertColumnTotals(grid As DataGridView)
+        Dim totals = grid.Rows(5)
+        Assert.False(totals.IsNewRow)
+        Assert.Equal("縦計", totals.Cells(0).Value)
+        Assert.Equal(Enumerable.Range(0, 5).Sum(Function(r) CLng(grid.Rows(r).Cells(1).Value)).ToString(), totals.Cells(1).Value)
+    End Sub
+
     <Fact>
     Public Sub Loads_predicts_draws_the_matrix_exports_and_closes()
         NewWorkDirWithModelData(withModels:=True)
@@ -48,6 +56,7 @@ Public Class PrineVanTests
         Assert.NotEqual("", f.抽出I_計Tb.Text)
         Dim first = f.AI予測EIQマトリクス表Dgv.Rows(0)
         Assert.Equal(Enumerable.Range(1, 5).Sum(Function(c) CLng(first.Cells(c).Value)).ToString(), first.Cells(6).Value)
+        AssertColumnTotals(f.AI予測EIQマトリクス表Dgv)
         Assert.Equal("計", f.AI予測従来計算出荷先Dgv.Rows(5).Cells(1).Value)
         Assert.Equal("縦計", f.AI予測従来計算アイテムDgv.Rows(5).Cells(1).Value)
         Dim rowsCell = f.AI予測EIQマトリクス表Dgv.Rows(0).Cells(1).Value
@@ -77,7 +86,10 @@ Public Class PrineVanTests
         Assert.Equal(1L, CLng(Scalar(ModelDb, "SELECT COUNT(*) FROM T600_手計算 WHERE 行数 > 0")))
         Assert.Equal(CStr(Scalar(ModelDb, "SELECT E1 FROM T600_手計算")), f.実_EAI_Tb.Text)
         Assert.NotEqual("", f.比_EKK_Tb.Text)
-        Assert.True(f.誤差Dgv.Rows.Count >= 6)
+        AssertColumnTotals(f.実計算Dgv)
+        AssertColumnTotals(f.AI予測EIQマトリクス表_複写Dgv)
+        Assert.Equal("縦計", f.誤差Dgv.Rows(5).Cells(0).Value)
+        Assert.Matches("^(-?[0-9.]+%|N/A)$", f.誤差Dgv.Rows(5).Cells(1).Value)
 
         Dim actual = f.実計算Dgv.Rows(0).Cells(1).Value
         OnUi(Sub() f.抽出_PL2Rb.Checked = True)
