@@ -191,12 +191,13 @@ Module AccessDbManager
 
             ' The original is deleted only after a compact has succeeded. If Delete fails because
             ' the file is in use, the Catch removes the .tmp copy and MyDB stays as it was.
-            ' Between Delete and Move, the database exists only as the .tmp file.
+            ' Between Delete and Move, the database exists only as the .tmp file, so the Catch
+            ' keeps it when MyDB is already gone.
             File.Delete(MyDB)
             File.Move(tempDb, MyDB)
 
         Catch ex As Exception
-            If File.Exists(tempDb) Then File.Delete(tempDb)
+            If File.Exists(tempDb) AndAlso File.Exists(MyDB) Then File.Delete(tempDb)
             MsgBox("Access最適化エラー: " & ex.Message)
         End Try
     End Sub
@@ -461,8 +462,8 @@ Module AccessDbManager
     ''' <param name="MySheet">インポート元のシート名（例: "スケジューラリミット"）</param>
     Public Sub ImportExcelToAccess(MyDB As String, MyTable As String, MyExcel As String, MySheet As String)
         ' Replaces MyTable with the content of the workbook MyExcel through a separate Access
-        ' instance. Errors go only to the console. Quit and release run in Finally even after a
-        ' failure.
+        ' instance. Errors go to the console and are rethrown to the caller. Quit and release run
+        ' in Finally even after a failure.
         Dim oAccess As Microsoft.Office.Interop.Access.Application
         oAccess = CreateObject("Access.Application")
 
@@ -491,6 +492,7 @@ Module AccessDbManager
 
         Catch ex As Exception
             Console.WriteLine("実行エラー: " & ex.Message)
+            Throw
 
         Finally
             oAccess.Quit(Microsoft.Office.Interop.Access.AcQuitOption.acQuitSaveAll)
@@ -500,13 +502,13 @@ Module AccessDbManager
 
     ''' <summary>
     ''' Drops every view (stored select query) whose name starts with Query名, up to the first "*".
-    ''' As in DEL_table, a name without "*" still acts as a prefix. Exceptions here are not caught.
+    ''' As in DEL_table, a name without "*" still acts as a prefix. Exceptions here are not caught,
+    ''' but the catalog and the connection are released first.
     ''' </summary>
     Public Sub DEL_Query(Query名 As String)
 
         Dim Retu As Integer = 0   '削除ループ用
-        ' Matches are stored from index 1, so at most 50 views can be dropped per call, and a 51st
-        ' match throws.
+        ' Matches are stored from index 1; the array grows when more than 50 views match.
         Dim Cols(50) As String '削除するViewを格納
         Dim j As Integer       '一時的に使用
         Dim Lenght As Integer  'Queryの抽出文字数
@@ -528,38 +530,42 @@ Module AccessDbManager
             Query名 = Microsoft.VisualBasic.Left(Query名, Lenght)
         End If
 
-        '削除する 「Query」を　配列に格納
-        For Each v In cat.Views
-            If Microsoft.VisualBasic.Left(v.Name, Lenght) = Query名 Then
-                j = j + 1
-                Cols(j) = v.Name
+        Try
+            '削除する 「Query」を　配列に格納
+            For Each v In cat.Views
+                If Microsoft.VisualBasic.Left(v.Name, Lenght) = Query名 Then
+                    j = j + 1
+                    If j > UBound(Cols) Then ReDim Preserve Cols(j)
+                    Cols(j) = v.Name
+                End If
+            Next
+
+            '選択した全ての、「Query」を削除
+            For Retu = 1 To j
+                cn.Execute("DROP VIEW " & Cols(Retu))
+
+            Next Retu
+
+        Finally
+            '　終了処理
+            If cat IsNot Nothing Then
+                Try
+                    System.Runtime.InteropServices.Marshal.ReleaseComObject(cat)
+                Catch
+                End Try
+                cat = Nothing
             End If
-        Next
 
-        '選択した全ての、「Query」を削除
-        For Retu = 1 To j
-            cn.Execute("DROP VIEW " & Cols(Retu))
-
-        Next Retu
-
-        '　終了処理
-        If cat IsNot Nothing Then
-            Try
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(cat)
-            Catch
-            End Try
-            cat = Nothing
-        End If
-
-        ' 接続を閉じる
-        cn.Close()
-        If cn IsNot Nothing Then
-            Try
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(cn)
-            Catch
-            End Try
-            cn = Nothing
-        End If
+            ' 接続を閉じる
+            cn.Close()
+            If cn IsNot Nothing Then
+                Try
+                    System.Runtime.InteropServices.Marshal.ReleaseComObject(cn)
+                Catch
+                End Try
+                cn = Nothing
+            End If
+        End Try
 
     End Sub
 
@@ -764,7 +770,8 @@ Module AccessDbManager
     ''' Adds a DOUBLE 乱数 column to each existing one of the six summary tables and fills it with
     ''' Random.NextDouble values, which are 0 or more and below 1. Linked tables are resolved to
     ''' their source file and remote name, so the column is added and filled in the underlying
-    ''' table. Every failure is swallowed, and a failure skips the rest of that table.
+    ''' table. A failure skips the rest of that table. Failures while adding the column, and errors
+    ''' on single rows, are swallowed; any other failure is shown in a message box.
     ''' </summary>
     Public Sub 乱数追加()
 
@@ -904,6 +911,7 @@ Module AccessDbManager
                             Exit For
                         End If
                     Next
+                    Marshal.ReleaseComObject(cat2)
 
                     ' 列の存在は usedDb / usedTable を参照して判定し、更新も usedDb で行う
                     Try
@@ -1038,6 +1046,7 @@ Module AccessDbManager
                             cn.Close()
                         End Using
                     Catch ex As Exception
+                        MsgBox("乱数追加エラー: " & ex.Message)
                     End Try
 
                 End If
@@ -1045,6 +1054,9 @@ Module AccessDbManager
             Next
 
         Catch ex As Exception
+            MsgBox("乱数追加エラー: " & ex.Message)
+        Finally
+            If cat IsNot Nothing Then Marshal.ReleaseComObject(cat)
         End Try
     End Sub
 
@@ -1271,7 +1283,7 @@ Module AccessDbManager
     Public Sub T350_計算対象作成(進行連番 As Integer, E採用判定値 As Double, I採用判定値 As Double)
 
         ' 事前に関連する作成済みテーブルを削除
-        DEL_table("T500*")
+        DEL_table("T350*")
 
         ' テーブル作成（フィールド定義を一本化）
         K1.MySQL = "CREATE TABLE T350_計算対象 ("
@@ -1752,7 +1764,7 @@ Module AccessDbManager
 
     ''' <summary>
     ''' Writes summary counts and the 5 × 5 rank matrices for run K1.進行連番 into the T500_データモデル row
-    ''' whose モデル連番 equals that number. It reads T360_全出荷E集計, T360_全出荷I集計 and T800_計算対象. If any of
+    ''' whose モデル連番 equals that number. It reads T360_全出荷E集計, T370_全出荷I集計 and T800_計算対象. If any of
     ''' them is missing, the whole update stops at the first Catch.
     ''' </summary>
     Public Sub T500_データモデル更新改1()
@@ -1804,7 +1816,7 @@ Module AccessDbManager
                 End Using
 
                 ' アイテム数カウント
-                Using cmdI As New OleDb.OleDbCommand("SELECT Count(*) FROM [T360_全出荷I集計]", conn)
+                Using cmdI As New OleDb.OleDbCommand("SELECT Count(*) FROM [T370_全出荷I集計]", conn)
                     Dim resI = cmdI.ExecuteScalar()
                     If resI IsNot Nothing AndAlso Not IsDBNull(resI) Then
                         shoSu = Convert.ToDouble(resI)
@@ -1834,7 +1846,7 @@ Module AccessDbManager
                 End Using
 
                 ' Iランク別アイテム数（サマリ）
-                Using cmdISum As New OleDb.OleDbCommand("SELECT GPLIランク, Count(アイテム) FROM [T360_全出荷I集計] GROUP BY GPLIランク", conn)
+                Using cmdISum As New OleDb.OleDbCommand("SELECT GPLIランク, Count(アイテム) FROM [T370_全出荷I集計] GROUP BY GPLIランク", conn)
                     Using r As OleDb.OleDbDataReader = cmdISum.ExecuteReader()
                         While r.Read()
                             Dim keyI As String = If(IsDBNull(r(0)), "", r(0).ToString())
@@ -1955,8 +1967,7 @@ Module AccessDbManager
 
 
     ''' <summary>
-    ''' Same as T500_データモデル更新改1, except that the run number comes from T800_計算対象 and items are
-    ''' counted in T370_全出荷I集計.
+    ''' Same as T500_データモデル更新改1, except that the run number comes from T800_計算対象.
     ''' </summary>
     Public Sub T500_データモデル更新()
         ' アクティブな進行番号を取得（T800_計算対象 に存在する最初の連番を使用）

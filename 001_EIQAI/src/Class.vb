@@ -113,9 +113,10 @@ Module 手集計
 
                 Console.WriteLine("クエリ「Q350_計算対象1」が正常に作成されました。")
             Catch ex As Exception
-                ' Failures are only written to the console and not rethrown. The caller cannot
-                ' tell whether Q350_計算対象1 exists or still holds the previous threshold.
+                ' Failures are written to the console and rethrown, so the caller stops instead of
+                ' reading a missing view or one that holds the previous threshold.
                 Console.WriteLine("エラーが発生しました: " & ex.Message)
+                Throw
             End Try
         End Using
     End Sub
@@ -159,6 +160,7 @@ Module 手集計
 
         AccessDbManager.DEL_table("T780*")
         AccessDbManager.DEL_table("T800*")
+        AccessDbManager.DEL_table("T350*")
         MySQL =
             "SELECT
                         T200.行連番,

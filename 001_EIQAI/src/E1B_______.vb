@@ -58,7 +58,9 @@ Public Class E1B_データ前処理F
                 Next
                 conn.Close()
             End Using
-        Catch
+        Catch ex As Exception
+            MessageBox.Show("キー=0行の削除に失敗しました: " & ex.Message, "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Return
         End Try
 
         メモ2Tb.Text = "テーブルアタッチ 完了"
@@ -208,7 +210,7 @@ Public Class E1B_データ前処理F
 
     ''' <summary>
     ''' Imports one table with its own Access instance. Errors are shown in a message box here and
-    ''' are not passed back to the caller.
+    ''' rethrown, so the caller falls back to its OLE DB copy.
     ''' </summary>
     Private Sub テーブルアタッチ1(Mytebl As String)
 
@@ -232,8 +234,12 @@ Public Class E1B_データ前処理F
 
         Catch ex As Exception
             MessageBox.Show("エラーが発生しました: " & ex.Message, "エラー")
+            Throw
         Finally
-            accApp.CloseCurrentDatabase()
+            Try
+                accApp.CloseCurrentDatabase()
+            Catch
+            End Try
             CType(accApp, Microsoft.Office.Interop.Access._Application).Quit(Microsoft.Office.Interop.Access.AcQuitOption.acQuitSaveAll)
             System.Runtime.InteropServices.Marshal.ReleaseComObject(accApp)
         End Try

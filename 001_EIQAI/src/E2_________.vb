@@ -166,13 +166,13 @@ Public Class E2_モデルデータ設定F
 
             If msgResult = MsgBoxResult.Yes Then
                 AccessDbManager.DEL_table("T250*")
-                T250_進行新規作成()
+                If Not T250_進行新規作成() Then Return
             Else
                 Return
             End If
         Else
-            ' If creation fails, only a message is shown, and the inserts below still run.
-            T250_進行新規作成()
+            ' If creation fails, a message is shown and nothing below runs.
+            If Not T250_進行新規作成() Then Return
         End If
 
         ' The 全計算回数1 and 全計算回数2 values are recomputed inside the record builders, so each builder
@@ -375,7 +375,7 @@ Public Class E2_モデルデータ設定F
         End Using
     End Sub
 
-    Private Sub T250_進行新規作成()
+    Private Function T250_進行新規作成() As Boolean
 
         Try
             Dim MyConString = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & MyDB
@@ -388,10 +388,12 @@ Public Class E2_モデルデータ設定F
                     cmd.ExecuteNonQuery()
                 End Using
             End Using
+            Return True
         Catch ex As Exception
             MsgBox($"T250_進行作成エラー: {ex.Message}", MsgBoxStyle.Critical, "エラー")
+            Return False
         End Try
-    End Sub
+    End Function
 
     ''' <summary>
     ''' Interpolates in two straight segments, min to base for the first half of the steps and base

@@ -32,12 +32,17 @@ Public Class E3_モデルデータ作成F
 
 
     Private Sub E3_モデルデータ作成実行Bt_Click(sender As Object, e As EventArgs) Handles E3_モデルデータ作成実行Bt.Click
+        ' The button is disabled during the run, so a click that DoEvents dispatches starts no
+        ' second run inside it.
+        E3_モデルデータ作成実行Bt.Enabled = False
         Try
             ' 進行データベースの作成Chkが'済'でないレコードを順次処理
             進行読込()
         Catch ex As Exception
             MsgBox($"処理エラー: {ex.Message}{vbCrLf}{ex.StackTrace}", MsgBoxStyle.Critical)
             進行状況L.Text = "エラーが発生しました。"
+        Finally
+            E3_モデルデータ作成実行Bt.Enabled = True
         End Try
 
     End Sub
@@ -140,7 +145,7 @@ Public Class E3_モデルデータ作成F
                 Try
 
                     ' 現在の処理状況を表示
-                    進行状況L.Text = $"進行連番 {K1.進行連番} / {totalCountAfter} の処理を開始します。" & "    Escキーで中断可能"
+                    進行状況L.Text = $"進行連番 {K1.進行連番} の処理を開始します。({processedCountAfter + 1}/{totalCountAfter})" & "    Escキーで中断可能"
                     進行状況L.Refresh()
                     ' Lets the label repaint and lets the close and Esc handling see input while
                     ' the loop runs on the UI thread.

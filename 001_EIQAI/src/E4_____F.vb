@@ -204,10 +204,12 @@ Public Class E4_機械学習F
 
             ' 各出力フィールドに対して個別モデルを作成
             trainedModels.Clear()
+            Dim 失敗数 As Integer = 0
 
             ' One model is built for each name in 出力フィールド名リスト: 12 fixed names plus 6 groups of 25,
             ' 162 in all. Each name is used as labelColumnName and must equal a ModelData field.
-            ' Otherwise Fit throws for that name and it is skipped without a message.
+            ' Otherwise Fit throws for that name, its earlier zip is deleted, and it is reported
+            ' after the loop.
             For Each outputField In 出力フィールド名リスト
                 Try
                     ' パイプラインの構築（入力: 出荷先数, アイテム数 -> 出力: 指定フィールド）
@@ -234,15 +236,22 @@ Public Class E4_機械学習F
                     Application.DoEvents()
 
                 Catch ex As Exception
-                    ' 個別フィールドのエラーは無視して続行
+                    ' 個別フィールドのエラーは記録して続行
+                    失敗数 += 1
+                    File.Delete(Path.Combine(modelFolder, $"{outputField}.zip"))
                 End Try
             Next
 
             学習状態Lb.Text = $"学習完了 ({trainedModels.Count} モデル)"
             ' The reported count covers successful fields only. A failed field leaves no entry,
             ' and its grid row shows an empty value.
-            MsgBox($"機械学習が完了、PrineVanソフト使用可。{vbCrLf}{trainedModels.Count} 個のモデルを保存しました。",
-                   MsgBoxStyle.Information, "学習完了")
+            If 失敗数 > 0 Then
+                MsgBox($"{失敗数} 個のフィールドの学習に失敗しました。{vbCrLf}{trainedModels.Count} 個のモデルを保存しました。",
+                       MsgBoxStyle.Exclamation, "学習エラー")
+            Else
+                MsgBox($"機械学習が完了、PrineVanソフト使用可。{vbCrLf}{trainedModels.Count} 個のモデルを保存しました。",
+                       MsgBoxStyle.Information, "学習完了")
+            End If
 
         Catch ex As Exception
             学習状態Lb.Text = "学習エラー"

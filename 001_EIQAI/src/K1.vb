@@ -249,7 +249,7 @@ Module K1
 
     ''' <summary>
     ''' Reads only the first row of My_DATA11. An empty table makes Rows(0) throw. There is no
-    ''' handler here, so the error reaches the caller.
+    ''' handler here, so the error reaches the caller after the connection is closed.
     ''' </summary>
     Public Sub My_DATA1読込()
         Dim AccessCn As New OleDbConnection
@@ -261,22 +261,25 @@ Module K1
         AccessCn.ConnectionString = temp
         'MyDB接続
         AccessCn.Open()
-        'My_DATA11データ読込
-        Dim dt As New DataTable
-        Dim cmd As New OleDbCommand("SELECT My_DATA11.* FROM My_DATA11;", AccessCn)
-        Dim adapter As New OleDbDataAdapter(cmd)
-        adapter.Fill(dt)
-        設定者 = dt.Rows(0)("設定者").ToString
-        ケース出荷ランクキー = dt.Rows(0)("ケース出荷ランクキー").ToString
-        バラ出荷ランクキー = dt.Rows(0)("バラ出荷ランクキー").ToString
-        分析日 = dt.Rows(0)("分析日").ToString
-        ランクA1 = dt.Rows(0)("ランクA1").ToString
-        ランクA2 = dt.Rows(0)("ランクA2").ToString
-        ランクB = dt.Rows(0)("ランクB").ToString
-        ランクC = dt.Rows(0)("ランクC").ToString
-        ランクD = dt.Rows(0)("ランクD").ToString
-        AccessCn.Close()
-        AccessCn.Dispose()
+        Try
+            'My_DATA11データ読込
+            Dim dt As New DataTable
+            Dim cmd As New OleDbCommand("SELECT My_DATA11.* FROM My_DATA11;", AccessCn)
+            Dim adapter As New OleDbDataAdapter(cmd)
+            adapter.Fill(dt)
+            設定者 = dt.Rows(0)("設定者").ToString
+            ケース出荷ランクキー = dt.Rows(0)("ケース出荷ランクキー").ToString
+            バラ出荷ランクキー = dt.Rows(0)("バラ出荷ランクキー").ToString
+            分析日 = dt.Rows(0)("分析日").ToString
+            ランクA1 = dt.Rows(0)("ランクA1").ToString
+            ランクA2 = dt.Rows(0)("ランクA2").ToString
+            ランクB = dt.Rows(0)("ランクB").ToString
+            ランクC = dt.Rows(0)("ランクC").ToString
+            ランクD = dt.Rows(0)("ランクD").ToString
+        Finally
+            AccessCn.Close()
+            AccessCn.Dispose()
+        End Try
     End Sub
     '--------------------------------------------------------------------------------------------
     '　My_DATA2テーブル作成、On_DATA2更新、My_DATA2読込み
@@ -298,9 +301,9 @@ Module K1
                     Console.WriteLine("テーブル 'My_DATA2' を作成しました。")
                 End Using
             Catch ex As Exception
-                ' Failures only go to the console. The caller is not told that the table was not
-                ' created.
-                Console.WriteLine("エラー: " & ex.Message)
+                ' A failure is shown in a message box; the caller is not told that the table was
+                ' not created.
+                MsgBox("My_DATA2作成エラー: " & ex.Message)
             End Try
         End Using
     End Sub
@@ -357,9 +360,9 @@ Module K1
                     Console.WriteLine($"{rowsAffected} 件のデータを保存（更新/追加）しました。")
                 End Using
             Catch ex As Exception
-                ' A missing My_DATA2 table makes the COUNT fail. That case ends here with only a
-                ' console message.
-                Console.WriteLine("保存エラー: " & ex.Message)
+                ' A missing My_DATA2 table makes the COUNT fail. That case ends here with a
+                ' message box.
+                MsgBox("保存エラー: " & ex.Message)
             End Try
         End Using
     End Sub
@@ -397,7 +400,7 @@ Module K1
                     End Using
                 End Using
             Catch ex As Exception
-                Console.WriteLine("読込エラー: " & ex.Message)
+                MsgBox("読込エラー: " & ex.Message)
             End Try
         End Using
     End Sub

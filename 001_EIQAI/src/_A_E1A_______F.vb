@@ -23,9 +23,12 @@ Public Class E1A_データ前処理F
         ''********************************************************************
         ''T110_区分換算
         ''********************************************************************
-        Call T110_区分換算()
         メモ2Tb.Text = "T110_区分換算 開始"
         処理進度1Tb.BackColor = Color.PaleTurquoise
+        Me.Refresh()
+        Call T110_区分換算()
+        メモ2Tb.Text = "T110_区分換算 完了"
+        メモ2Tb.BackColor = Color.LightYellow
         Me.Refresh()
 
         ''********************************************************************
@@ -33,9 +36,6 @@ Public Class E1A_データ前処理F
         ''********************************************************************
         Call T200作成_EIQデータ加工()
 
-        メモ2Tb.Text = "T110_区分換算 完了"
-        メモ2Tb.BackColor = Color.LightYellow
-        Me.Refresh()
         処理進度2Tb.BackColor = Color.PaleTurquoise
         Me.Refresh()
 

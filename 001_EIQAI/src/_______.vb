@@ -50,14 +50,6 @@ Module 出荷データ集計
             "FROM T160_全出荷I集計;"
         AccessDbManager.SQL実行(MySQL)
 
-        MySQL = "INSERT INTO T300_I乱数 (" &
-            " 順位, アイテム, アイテム1, 乱数, I採用判定値, I判定 )" &
-            " SELECT T160_全出荷I集計.順位, T160_全出荷I集計.[アイテム], 'A' & [アイテム] AS アイテム1," &
-            " [T160_全出荷I集計]![乱数]+1 AS 乱数, " & I採用判定値 & " AS I採用判定値, " &
-            "IIf(([T160_全出荷I集計]![乱数]+1)<=" & I採用判定値 & ",'Yes','No') AS I判定 " &
-            "FROM T160_全出荷I集計;"
-        AccessDbManager.SQL実行(MySQL)
-
         ' T320 の作成：
         ' T300_E乱数からE判定='Yes'の出荷先を起点として、T200のG*フィールドを取得
         MySQL = "SELECT

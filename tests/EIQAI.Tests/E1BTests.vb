@@ -17,6 +17,8 @@ Public Class E1BTests
         Assert.Equal(0L, CLng(Scalar(ModelDb, "SELECT COUNT(*) FROM T160_全出荷E集計 WHERE 乱数 IS NULL")))
         Assert.Equal(1L, CLng(Scalar(ModelDb, "SELECT COUNT(*) FROM pragma_table_info('T160_全出荷I集計') WHERE name = 'I判定'")))
         Assert.Equal("E1B_データ前処理完了、 閉じて,メニューに戻る", f.メモ5Tb.Text)
+        ' My_DATA1 is not in this source: the import fails, and so does the OLE DB copy tried after it.
+        Assert.Contains(Messages, Function(m) m.StartsWith("テーブルコピー失敗"))
         Assert.Contains("300", Show(Of E0_MenuF)().Accdbの状況Tb.Text)
     End Sub
 

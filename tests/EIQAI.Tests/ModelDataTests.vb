@@ -36,12 +36,26 @@ Public Class ModelDataTests
         Assert.Equal(1L, Count("SELECT COUNT(*) FROM My_DATA2"))
 
         Dim e3 = Show(Of E3_モデルデータ作成F)()
-        Click(e3.E3_モデルデータ作成実行Bt)
+        ' A second click, dispatched by the run's DoEvents, starts no second run.
+        OnUi(Sub()
+                 Dim again As New System.Windows.Forms.Timer With {.Interval = 1}
+                 AddHandler again.Tick, Sub()
+                                            again.Stop()
+                                            e3.E3_モデルデータ作成実行Bt.PerformClick()
+                                        End Sub
+                 again.Start()
+                 e3.E3_モデルデータ作成実行Bt.PerformClick()
+                 again.Dispose()
+             End Sub)
+        Assert.Single(Messages, Function(m) m.StartsWith("モデルデータ作成が完了しました。"))
         Assert.Equal(0L, Count("SELECT COUNT(*) FROM T250_進行 WHERE 作成Chk IS NULL OR 作成Chk <> '済'"))
         Assert.Equal(0L, Count("SELECT COUNT(*) FROM T500_データモデル WHERE 行数 IS NULL OR E1 IS NULL"))
         Dim csv = File.ReadAllLines(Path.Combine(DataFolder, "EIQ分析AI化", "データモデル.csv"))
         Assert.Equal(10, csv.Length)
         Assert.StartsWith("モデル連番,出荷先数,アイテム数", csv(0).TrimStart(ChrW(&HFEFF)))
+        ' Building the calculation target again replaces T350_計算対象 and keeps the model table.
+        OnUi(Sub() AccessDbManager.T350_計算対象作成(1, 1, 1))
+        Assert.Equal(9L, Count("SELECT COUNT(*) FROM T500_データモデル"))
 
         Messages.Clear()
         Click(e3.E3_モデルデータ作成実行Bt)
