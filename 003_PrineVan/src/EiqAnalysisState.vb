@@ -289,24 +289,27 @@ Module EiqAnalysisState
         connectionString &= "Data Source=" & MyDB
         conn.ConnectionString = connectionString
         conn.Open()                                                   'データベースとの接続を開く
-        Dim dt As DataTable = New DataTable
-        Dim da As OleDbDataAdapter
-        cmd = New OleDbCommand("SELECT My_DATA11.* FROM My_DATA11;", conn)     'SQL文を送信コマンドに設定する
-        da = New OleDbDataAdapter(cmd)
-        ' Only the first row is read. An empty table makes Rows(0) throw, and there is no handler
-        ' here, so the exception reaches the caller.
-        da.Fill(dt)
-        設定者 = dt.Rows(0)("設定者").ToString                         '設定者
-        ケース出荷ランクキー = dt.Rows(0)("ケース出荷ランクキー").ToString       '集計キー名
-        バラ出荷ランクキー = dt.Rows(0)("バラ出荷ランクキー").ToString       '集計キー名
-        分析日 = dt.Rows(0)("分析日").ToString                         '分析日
-        ランクA1 = dt.Rows(0)("ランクA1").ToString                     'EIQ_A1ランク
-        ランクA2 = dt.Rows(0)("ランクA2").ToString                     'EIQ_A2ランク
-        ランクB = dt.Rows(0)("ランクB").ToString                       'EIQ_Bランク
-        ランクC = dt.Rows(0)("ランクC").ToString                       'EIQ_Cランク
-        ランクD = dt.Rows(0)("ランクD").ToString                       'EIQ_Dランク
-        conn.Close()                                                   '切断する
-        conn.Dispose()                                                 'リソースをクリーンアップする
+        Try
+            Dim dt As DataTable = New DataTable
+            Dim da As OleDbDataAdapter
+            cmd = New OleDbCommand("SELECT My_DATA11.* FROM My_DATA11;", conn)     'SQL文を送信コマンドに設定する
+            da = New OleDbDataAdapter(cmd)
+            ' Only the first row is read. An empty table makes Rows(0) throw, and there is no handler
+            ' here, so the exception reaches the caller after Finally closes the connection.
+            da.Fill(dt)
+            設定者 = dt.Rows(0)("設定者").ToString                         '設定者
+            ケース出荷ランクキー = dt.Rows(0)("ケース出荷ランクキー").ToString       '集計キー名
+            バラ出荷ランクキー = dt.Rows(0)("バラ出荷ランクキー").ToString       '集計キー名
+            分析日 = dt.Rows(0)("分析日").ToString                         '分析日
+            ランクA1 = dt.Rows(0)("ランクA1").ToString                     'EIQ_A1ランク
+            ランクA2 = dt.Rows(0)("ランクA2").ToString                     'EIQ_A2ランク
+            ランクB = dt.Rows(0)("ランクB").ToString                       'EIQ_Bランク
+            ランクC = dt.Rows(0)("ランクC").ToString                       'EIQ_Cランク
+            ランクD = dt.Rows(0)("ランクD").ToString                       'EIQ_Dランク
+        Finally
+            conn.Close()                                                   '切断する
+            conn.Dispose()                                                 'リソースをクリーンアップする
+        End Try
     End Sub
 
     Sub My_DATA2作成()
@@ -336,7 +339,7 @@ Module EiqAnalysisState
                 End Using
 
             Catch ex As Exception
-                Console.WriteLine("エラー: " & ex.Message)
+                MsgBox("My_DATA2作成エラー: " & ex.Message)
             End Try
         End Using
     End Sub
@@ -393,7 +396,7 @@ Module EiqAnalysisState
                 End Using
 
             Catch ex As Exception
-                Console.WriteLine("保存エラー: " & ex.Message)
+                MsgBox("保存エラー: " & ex.Message)
             End Try
         End Using
     End Sub
@@ -428,7 +431,7 @@ Module EiqAnalysisState
                 End Using
 
             Catch ex As Exception
-                Console.WriteLine("読込エラー: " & ex.Message)
+                MsgBox("読込エラー: " & ex.Message)
             End Try
         End Using
     End Sub

@@ -447,6 +447,12 @@ Partial Public Class PrineVanFrom
 
     Private Sub 比較開始Bt_Click(sender As Object, e As EventArgs) Handles 比較開始Bt.Click
 
+        ' 予測実行Bt copies the counts into the two boxes below; before a prediction they are empty.
+        If Not IsNumeric(出荷先数2Tb.Text) OrElse Not IsNumeric(アイテム数2Tb.Text) Then
+            MsgBox("先にAI予測を実行してください。", MsgBoxStyle.Exclamation, "入力エラー")
+            Return
+        End If
+
         予測計算Gb作成()
         Set表示チェック2GbEnabled(True)
 
@@ -454,15 +460,19 @@ Partial Public Class PrineVanFrom
         ' missing or on any error.
         EMax = GetMaxRankFromTable("T160_全出荷E集計")
         IMax = GetMaxRankFromTable("T160_全出荷I集計")
+        If EMax = 0 OrElse IMax = 0 Then
+            MsgBox("T160_全出荷E集計 または T160_全出荷I集計 の件数が 0 です。", MsgBoxStyle.Exclamation, "エラー")
+            Return
+        End If
 
-        ' CInt throws if the box is empty or not numeric. No handler catches it here.
+        ' The boxes were checked above, so CInt does not throw here.
         Dim EEB As Integer = CInt(出荷先数2Tb.Text)
 
         ' In VB, / on Integers is floating division. For example, 120 shipping destinations
         ' entered with EMax 400 give EEA 0.3.
         Dim EEA As Double = EEB / EMax
 
-        Dim IIB As Integer = CInt(アイテム数Tb.Text)
+        Dim IIB As Integer = CInt(アイテム数2Tb.Text)
         Dim IIA As Double = IIB / IMax
 
 

@@ -276,6 +276,8 @@ Partial Public Class PrineVanFrom
             If AI予測データDgv Is Nothing OrElse AI予測データDgv.Rows Is Nothing OrElse AI予測データDgv.Rows.Count = 0 Then
                 抽出I_A1Tb.Text = String.Empty : 抽出I_A2Tb.Text = String.Empty
                 抽出I_BTb.Text = String.Empty : 抽出I_CTb.Text = String.Empty : 抽出I_DTb.Text = String.Empty : 抽出I_計Tb.Text = String.Empty
+                抽出E_A1Tb.Text = String.Empty : 抽出E_A2Tb.Text = String.Empty
+                抽出E_BTb.Text = String.Empty : 抽出E_CTb.Text = String.Empty : 抽出E_DTb.Text = String.Empty : 抽出E_計Tb.Text = String.Empty
                 Return
             End If
 

@@ -19,11 +19,12 @@ Module 手集計1
             If File.Exists(Mydb) Then
                 ' 1) Access プロセスを先に終了させる（保険）
                 Try
-                    ' This kills every running Access process, not only one holding Mydb, so
-                    ' unsaved work in other Access windows is lost.
+                    ' Only a hidden Access (no window, as automation leaves it) or one whose window
+                    ' names Mydb is ended, so other Access windows keep their unsaved work.
                     Dim procs As System.Diagnostics.Process() = System.Diagnostics.Process.GetProcessesByName("MSACCESS")
                     For Each p As System.Diagnostics.Process In procs
                         Try
+                            If p.MainWindowHandle <> IntPtr.Zero AndAlso Not p.MainWindowTitle.Contains(Path.GetFileNameWithoutExtension(Mydb)) Then Continue For
                             p.Kill()
                             p.WaitForExit(2000)
                         Catch
@@ -464,8 +465,9 @@ Module 手集計1
             Console.WriteLine($"テーブル [{tableName}] の作成とインポートが完了しました。")
 
         Catch ex As Exception
-            ' Import errors only reach the console; the caller gets no exception.
+            ' Import errors go to the console and are rethrown to the caller.
             Console.WriteLine("実行エラー: " & ex.Message)
+            Throw
         Finally
             accessApp.Quit(Microsoft.Office.Interop.Access.AcQuitOption.acQuitSaveAll)
             System.Runtime.InteropServices.Marshal.ReleaseComObject(accessApp)
@@ -483,7 +485,7 @@ Module 手集計1
         CT1 = CreateObject("ADOX.Catalog")
         CT1.ActiveConnection = CN
 
-        ' Slot 0 is never used, so at most 50 matching queries fit; a 51st throws.
+        ' Slot 0 is never used; the array grows when more than 50 queries match.
         Dim ARR(50) As String
         Dim I As Integer = 0
         Dim J As Integer = 0
@@ -495,35 +497,40 @@ Module 手集計1
             iPos = InStr(Query名, "*") - 1
             Query名 = Microsoft.VisualBasic.Left(Query名, iPos)
         End If
-        For Each TB1 In CT1.Views
-            If Left(TB1.Name, iPos) = Query名 Then
-                I = I + 1
-                ARR(I) = TB1.Name
+        Try
+            For Each TB1 In CT1.Views
+                If Left(TB1.Name, iPos) = Query名 Then
+                    I = I + 1
+                    If I > UBound(ARR) Then ReDim Preserve ARR(I)
+                    ARR(I) = TB1.Name
+                End If
+            Next TB1
+
+            ' Names are collected first and dropped afterwards so the Views collection is not changed
+            ' while it is being enumerated. A failed drop leaves through Finally, which still
+            ' releases the catalog and closes the connection.
+            For J = 1 To I
+                CN.Execute("DROP VIEW " & ARR(J))
+            Next J
+
+        Finally
+            If (Not CT1 Is Nothing) Then
+                Try
+                    System.Runtime.InteropServices.Marshal.ReleaseComObject(CT1)
+                Catch
+                End Try
+                CT1 = Nothing
             End If
-        Next TB1
 
-        ' Names are collected first and dropped afterwards so the Views collection is not changed
-        ' while it is being enumerated.
-        For J = 1 To I
-            CN.Execute("DROP VIEW " & ARR(J))
-        Next J
-
-        If (Not CT1 Is Nothing) Then
-            Try
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(CT1)
-            Catch
-            End Try
-            CT1 = Nothing
-        End If
-
-        CN.Close()
-        If (Not CN Is Nothing) Then
-            Try
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(CN)
-            Catch
-            End Try
-            CN = Nothing
-        End If
+            CN.Close()
+            If (Not CN Is Nothing) Then
+                Try
+                    System.Runtime.InteropServices.Marshal.ReleaseComObject(CN)
+                Catch
+                End Try
+                CN = Nothing
+            End If
+        End Try
 
         '------------------------------------------------------------------------
 
@@ -598,8 +605,8 @@ Module 手集計1
 ' Call  Search_Table(テーブル名)'存在しない場合FalseをかえしTRUE【指定されたテーブルは存在している】	
 ''--------------------------------------------------------------------------------------------------- 
 
-        Dim listType As String = Table名.Substring(0, 2)
-        ' Names shorter than two characters throw in the Substring above, outside the Try.
+        ' Names shorter than two characters are compared whole, as in DEL_table.
+        Dim listType As String = If(Table名.Length >= 2, Table名.Substring(0, 2), Table名)
         If listType = "MS" Or listType = "ms" Then
             MsgBox("システムテーブルは対象外")
             Return False

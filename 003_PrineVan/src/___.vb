@@ -96,8 +96,8 @@ Module 手集計
         Dim sqlDrop As String = "DROP VIEW Q350_計算対象1;"
 
         Using cn As New OleDbConnection(cs)
-            ' A failure here is only written to the console and the caller carries on, so the view
-            ' may be missing or still hold an earlier definition.
+            ' A failure here is written to the console and rethrown, so the caller stops instead of
+            ' reading a view that is missing or still holds an earlier definition.
             Try
                 cn.Open()
 
@@ -119,6 +119,7 @@ Module 手集計
                 Console.WriteLine("クエリ「Q350_計算対象1」が正常に作成されました。")
             Catch exAll As Exception
                 Console.WriteLine("エラーが発生しました: " & exAll.Message)
+                Throw
             End Try
         End Using
     End Sub
@@ -161,6 +162,7 @@ Module 手集計
     Public Sub T350_計算対象作成()
         手集計1.DEL_table("T780*")
         手集計1.DEL_table("T800*")
+        手集計1.DEL_table("T350*")
 
 
         ' Takes only customers whose 判定 is 'Yes'. T300_E乱数 writes '' there, so nothing is taken
@@ -185,8 +187,8 @@ Module 手集計
         SQL実行(MySQL)
 
         ' There is no IS NOT NULL filter here, so a chosen item with no line from a chosen
-        ' customer still yields one row with empty 出荷先 and measures. T350_計算対象 must not exist when
-        ' this runs, because SELECT ... INTO creates it.
+        ' customer still yields one row with empty 出荷先 and measures. T350_計算対象 is dropped above,
+        ' because SELECT ... INTO creates it.
         MySQL = "SELECT
                         T780_採用出荷先.行連番,
                         T780_採用出荷先.出荷先1 as 出荷先,

@@ -76,13 +76,22 @@ Public Class PrineVanTests
     <Fact>
     Public Sub Compares_the_prediction_with_a_calculation_on_the_model_database()
         NewWorkDirWithModelData(withModels:=True)
-        Dim f = Predicted(Show(Of PrineVanFrom)())
+        Dim f = Show(Of PrineVanFrom)()
+        Click(f.AI予測と実計算比較移動Bt)
+        Click(f.比較開始Bt)
+        Assert.Equal("先にAI予測を実行してください。", Messages.Single())
+        Click(f.EI変更Tb)
+        Predicted(f)
         Click(f.AI予測と実計算比較移動Bt)
         Assert.Same(f.AI予測と実計算比較Tp, f.PrineVan_Tc.SelectedTab)
         Assert.Equal("", f.実_EAI_Tb.Text)
 
+        ' The comparison takes the counts of the prediction, not an item count edited since.
+        Dim items = f.アイテム数Tb.Text
+        OnUi(Sub() f.アイテム数Tb.Text = "1")
         Click(f.比較開始Bt)
         Assert.Empty(Messages.Where(Function(m) m.Contains("エラー")))
+        Assert.Equal(items, f.実_IKK_Tb.Text)
         Assert.Equal(1L, CLng(Scalar(ModelDb, "SELECT COUNT(*) FROM T600_手計算 WHERE 行数 > 0")))
         Assert.Equal(CStr(Scalar(ModelDb, "SELECT E1 FROM T600_手計算")), f.実_EAI_Tb.Text)
         Assert.NotEqual("", f.比_EKK_Tb.Text)
@@ -97,6 +106,10 @@ Public Class PrineVanTests
 
         Click(f.EI変更Tb)
         Assert.Same(f.AI予測計算Tp, f.PrineVan_Tc.SelectedTab)
+
+        ' Building the calculation target again replaces T350_計算対象.
+        OnUi(Sub() 手集計.T350_計算対象作成())
+        Assert.Empty(Messages.Where(Function(m) m.Contains("エラー")))
     End Sub
 
 End Class
