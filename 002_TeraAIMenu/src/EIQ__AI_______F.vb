@@ -85,9 +85,9 @@ Public Class EIQ分析AI化フォルダ作成F
 
 
         Catch ex As Exception
-            ' Any failure stops the remaining steps; the memo boxes already filled show how far
-            ' the rebuild got.
-            Console.WriteLine($"エラーが発生しました: {ex.Message}")
+            ' Any failure stops the remaining steps and is shown in a message box; the memo boxes
+            ' already filled show how far the rebuild got.
+            MsgBox($"エラーが発生しました: {ex.Message}")
         End Try
 
     End Sub
