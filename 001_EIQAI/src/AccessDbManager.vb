@@ -460,10 +460,10 @@ Module AccessDbManager
     ''' <param name="MyTable">インポート先のテーブル名</param>
     ''' <param name="MyExcel">Excelファイル名（例: "PowerBIDB.xlsx"）</param>
     ''' <param name="MySheet">インポート元のシート名（例: "スケジューラリミット"）</param>
-    Public Sub ImportExcelToAccess(MyDB As String, MyTable As String, MyExcel As String, MySheet As String)
+    Public Function ImportExcelToAccess(MyDB As String, MyTable As String, MyExcel As String, MySheet As String) As Boolean
         ' Replaces MyTable with the content of the workbook MyExcel through a separate Access
-        ' instance. Errors go to the console and are rethrown to the caller. Quit and release run
-        ' in Finally even after a failure.
+        ' instance. Errors are shown in a message box and return False. Quit and release run in
+        ' Finally even after a failure.
         Dim oAccess As Microsoft.Office.Interop.Access.Application
         oAccess = CreateObject("Access.Application")
 
@@ -489,16 +489,18 @@ Module AccessDbManager
                  UseOA:=System.Reflection.Missing.Value)
 
             Console.WriteLine($"テーブル [{MyTable}] の作成とインポートが完了しました。")
+            Return True
 
         Catch ex As Exception
             Console.WriteLine("実行エラー: " & ex.Message)
-            Throw
+            MsgBox("実行エラー: " & ex.Message)
+            Return False
 
         Finally
             oAccess.Quit(Microsoft.Office.Interop.Access.AcQuitOption.acQuitSaveAll)
             Marshal.ReleaseComObject(oAccess)
         End Try
-    End Sub
+    End Function
 
     ''' <summary>
     ''' Drops every view (stored select query) whose name starts with Query名, up to the first "*".

@@ -13,7 +13,8 @@ Public Class E1A_データ前処理F
         ' T110_区分換算 is created later without dropping an earlier copy, so each run relies on
         ' starting from this newly created database.
         AccessDbManager.Db新規作成(K1.MyDB)
-        AccessDbManager.ImportExcelToAccess(K1.MyDB, "T100_Data", K1.ShippingExcel, K1.ShippingSheet)
+        ' Every step below reads T100_Data, so a failed import ends the run here.
+        If Not AccessDbManager.ImportExcelToAccess(K1.MyDB, "T100_Data", K1.ShippingExcel, K1.ShippingSheet) Then Return
         メモ1Tb.Text = "Db新規作成 出荷データインポート 完了"
         メモ1Tb.BackColor = Color.LightYellow
         ' Refresh repaints the form now; without it the progress text would not appear until the
