@@ -96,8 +96,9 @@ Module 手集計
         Dim sqlDrop As String = "DROP VIEW Q350_計算対象1;"
 
         Using cn As New OleDbConnection(cs)
-            ' A failure here is written to the console and rethrown, so the caller stops instead of
-            ' reading a view that is missing or still holds an earlier definition.
+            ' A failure here is shown in a message box, since the caller reads a view that may be
+            ' missing or still hold an earlier definition. It is not rethrown: 比較開始 has no
+            ' handler.
             Try
                 cn.Open()
 
@@ -119,7 +120,7 @@ Module 手集計
                 Console.WriteLine("クエリ「Q350_計算対象1」が正常に作成されました。")
             Catch exAll As Exception
                 Console.WriteLine("エラーが発生しました: " & exAll.Message)
-                Throw
+                MsgBox("Q350_計算対象1 作成エラー: " & exAll.Message)
             End Try
         End Using
     End Sub
