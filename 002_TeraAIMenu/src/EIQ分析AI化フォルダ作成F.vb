@@ -46,18 +46,15 @@ Public Class EIQ分析AI化フォルダ作成F
             メモ1Tb.Text = "EIQ分析AI化フォルダーを新規作成 完了"
 
             ' 2. 特定のフォルダ構造を作成 (計算結果, Models)
-            Dim sPath As String = K1.Tera計算DataPath & "\EIQ分析AI化"
-            Dim targetRoot As String = folderPath1
-
             ' 作成したいフォルダ
             Dim folderName1 As String = "計算結果"
-            Dim fullPath1 As String = Path.Combine(targetRoot, folderName1)
+            Dim fullPath1 As String = Path.Combine(folderPath1, folderName1)
 
             Directory.CreateDirectory(fullPath1)
             メモ2Tb.Text = "計算結果フォルダー・Modelsフォルダーを新規作成"
 
             Dim folderName2 As String = "Models"
-            Dim fullPath2 As String = Path.Combine(targetRoot, folderName2)
+            Dim fullPath2 As String = Path.Combine(folderPath1, folderName2)
 
             Directory.CreateDirectory(fullPath2)
 
