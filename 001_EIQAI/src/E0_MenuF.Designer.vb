@@ -41,7 +41,7 @@ Partial Class E0_MenuF
         Me.Accdbの状況L = New System.Windows.Forms.Label()
         Me.Label6 = New System.Windows.Forms.Label()
         Me.E1A_データ前処理Bt = New System.Windows.Forms.Button()
-        Me.E1B_データ前処理Tｂ = New System.Windows.Forms.Button()
+        Me.E1B_データ前処理Bt = New System.Windows.Forms.Button()
         Me.著作L = New System.Windows.Forms.Label()
         Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me.components)
         Me.E3_モデルデータ作成Bt = New System.Windows.Forms.Button()
@@ -197,7 +197,7 @@ Partial Class E0_MenuF
         Me.メニュー画面Ct1.Controls.Add(Me.Accdbの状況L)
         Me.メニュー画面Ct1.Controls.Add(Me.Label6)
         Me.メニュー画面Ct1.Controls.Add(Me.E1A_データ前処理Bt)
-        Me.メニュー画面Ct1.Controls.Add(Me.E1B_データ前処理Tｂ)
+        Me.メニュー画面Ct1.Controls.Add(Me.E1B_データ前処理Bt)
         Me.メニュー画面Ct1.Font = New System.Drawing.Font("MS UI Gothic", 10.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
         Me.メニュー画面Ct1.Location = New System.Drawing.Point(115, 80)
         Me.メニュー画面Ct1.Margin = New System.Windows.Forms.Padding(5, 4, 5, 4)
@@ -253,18 +253,18 @@ Partial Class E0_MenuF
         Me.ToolTip1.SetToolTip(Me.E1A_データ前処理Bt, "Tera計算Dataの「出荷データ.xlsx」を使用")
         Me.E1A_データ前処理Bt.UseVisualStyleBackColor = False
         '
-        'E1B_データ前処理Tｂ
+        'E1B_データ前処理Bt
         '
-        Me.E1B_データ前処理Tｂ.BackColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer))
-        Me.E1B_データ前処理Tｂ.Font = New System.Drawing.Font("MS UI Gothic", 10.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
-        Me.E1B_データ前処理Tｂ.Location = New System.Drawing.Point(545, 40)
-        Me.E1B_データ前処理Tｂ.Margin = New System.Windows.Forms.Padding(5, 4, 5, 4)
-        Me.E1B_データ前処理Tｂ.Name = "E1B_データ前処理Tｂ"
-        Me.E1B_データ前処理Tｂ.Size = New System.Drawing.Size(429, 34)
-        Me.E1B_データ前処理Tｂ.TabIndex = 2
-        Me.E1B_データ前処理Tｂ.Text = "1B Tera計算.accdbにアタッチする"
-        Me.ToolTip1.SetToolTip(Me.E1B_データ前処理Tｂ, "計算DATAの「Tera計算.accdb」を利用する")
-        Me.E1B_データ前処理Tｂ.UseVisualStyleBackColor = False
+        Me.E1B_データ前処理Bt.BackColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer))
+        Me.E1B_データ前処理Bt.Font = New System.Drawing.Font("MS UI Gothic", 10.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.E1B_データ前処理Bt.Location = New System.Drawing.Point(545, 40)
+        Me.E1B_データ前処理Bt.Margin = New System.Windows.Forms.Padding(5, 4, 5, 4)
+        Me.E1B_データ前処理Bt.Name = "E1B_データ前処理Bt"
+        Me.E1B_データ前処理Bt.Size = New System.Drawing.Size(429, 34)
+        Me.E1B_データ前処理Bt.TabIndex = 2
+        Me.E1B_データ前処理Bt.Text = "1B Tera計算.accdbにアタッチする"
+        Me.ToolTip1.SetToolTip(Me.E1B_データ前処理Bt, "計算DATAの「Tera計算.accdb」を利用する")
+        Me.E1B_データ前処理Bt.UseVisualStyleBackColor = False
         '
         '著作L
         '
@@ -331,7 +331,7 @@ Partial Class E0_MenuF
     Friend WithEvents メニュー画面Ct1 As GroupBox
     Friend WithEvents Label6 As Label
     Friend WithEvents E1A_データ前処理Bt As Button
-    Friend WithEvents E1B_データ前処理Tｂ As Button
+    Friend WithEvents E1B_データ前処理Bt As Button
     Friend WithEvents Accdbの状況Tb As RichTextBox
     Friend WithEvents Accdbの状況L As Label
     Friend WithEvents 著作L As Label

@@ -25,7 +25,7 @@ Public Class E0_MenuF
         newF.Show()
     End Sub
 
-    Private Sub E1B_データ前処理Tｂ_Click(sender As Object, e As EventArgs) Handles E1B_データ前処理Tｂ.Click
+    Private Sub E1B_データ前処理Bt_Click(sender As Object, e As EventArgs) Handles E1B_データ前処理Bt.Click
         Dim newF As New E1B_データ前処理F
         newF.Show()
     End Sub

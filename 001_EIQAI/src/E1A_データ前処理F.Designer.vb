@@ -22,7 +22,7 @@ Partial Class E1A_データ前処理F
     'コード エディターを使って変更しないでください。
     <System.Diagnostics.DebuggerStepThrough()>
     Private Sub InitializeComponent()
-        Me.E1_閉じるTb = New System.Windows.Forms.Button()
+        Me.E1_閉じるBt = New System.Windows.Forms.Button()
         Me.著作L = New System.Windows.Forms.Label()
         Me.画面Ct = New System.Windows.Forms.TabControl()
         Me.作成開始Tp = New System.Windows.Forms.TabPage()
@@ -61,10 +61,10 @@ Partial Class E1A_データ前処理F
         Me.計算ルールGb = New System.Windows.Forms.GroupBox()
         Me.Label8 = New System.Windows.Forms.Label()
         Me.Label7 = New System.Windows.Forms.Label()
-        Me.計算の設定値にするTb = New System.Windows.Forms.Button()
+        Me.計算の設定値にするBt = New System.Windows.Forms.Button()
         Me.レコード空白Bt = New System.Windows.Forms.Button()
         Me.Label1 = New System.Windows.Forms.Label()
-        Me.変更追加Tb = New System.Windows.Forms.Button()
+        Me.変更追加Bt = New System.Windows.Forms.Button()
         Me.バラ出荷Cb = New System.Windows.Forms.ComboBox()
         Me.ランクA2Tb = New System.Windows.Forms.TextBox()
         Me.連番Cb = New System.Windows.Forms.ComboBox()
@@ -88,15 +88,15 @@ Partial Class E1A_データ前処理F
         Me.GroupBox2.SuspendLayout()
         Me.SuspendLayout()
         '
-        'E1_閉じるTb
+        'E1_閉じるBt
         '
-        Me.E1_閉じるTb.BackColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer))
-        Me.E1_閉じるTb.Location = New System.Drawing.Point(35, 533)
-        Me.E1_閉じるTb.Name = "E1_閉じるTb"
-        Me.E1_閉じるTb.Size = New System.Drawing.Size(151, 23)
-        Me.E1_閉じるTb.TabIndex = 9
-        Me.E1_閉じるTb.Text = "閉じる"
-        Me.E1_閉じるTb.UseVisualStyleBackColor = False
+        Me.E1_閉じるBt.BackColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer))
+        Me.E1_閉じるBt.Location = New System.Drawing.Point(35, 533)
+        Me.E1_閉じるBt.Name = "E1_閉じるBt"
+        Me.E1_閉じるBt.Size = New System.Drawing.Size(151, 23)
+        Me.E1_閉じるBt.TabIndex = 9
+        Me.E1_閉じるBt.Text = "閉じる"
+        Me.E1_閉じるBt.UseVisualStyleBackColor = False
         '
         '著作L
         '
@@ -471,10 +471,10 @@ Partial Class E1A_データ前処理F
         '
         Me.計算ルールGb.Controls.Add(Me.Label8)
         Me.計算ルールGb.Controls.Add(Me.Label7)
-        Me.計算ルールGb.Controls.Add(Me.計算の設定値にするTb)
+        Me.計算ルールGb.Controls.Add(Me.計算の設定値にするBt)
         Me.計算ルールGb.Controls.Add(Me.レコード空白Bt)
         Me.計算ルールGb.Controls.Add(Me.Label1)
-        Me.計算ルールGb.Controls.Add(Me.変更追加Tb)
+        Me.計算ルールGb.Controls.Add(Me.変更追加Bt)
         Me.計算ルールGb.Controls.Add(Me.バラ出荷Cb)
         Me.計算ルールGb.Controls.Add(Me.ランクA2Tb)
         Me.計算ルールGb.Controls.Add(Me.連番Cb)
@@ -512,14 +512,14 @@ Partial Class E1A_データ前処理F
         Me.Label7.TabIndex = 8
         Me.Label7.Text = "ケース出荷   バラ出荷"
         '
-        '計算の設定値にするTb
+        '計算の設定値にするBt
         '
-        Me.計算の設定値にするTb.Location = New System.Drawing.Point(256, 73)
-        Me.計算の設定値にするTb.Name = "計算の設定値にするTb"
-        Me.計算の設定値にするTb.Size = New System.Drawing.Size(349, 23)
-        Me.計算の設定値にするTb.TabIndex = 7
-        Me.計算の設定値にするTb.Text = "計算の設定値にする()"
-        Me.計算の設定値にするTb.UseVisualStyleBackColor = True
+        Me.計算の設定値にするBt.Location = New System.Drawing.Point(256, 73)
+        Me.計算の設定値にするBt.Name = "計算の設定値にするBt"
+        Me.計算の設定値にするBt.Size = New System.Drawing.Size(349, 23)
+        Me.計算の設定値にするBt.TabIndex = 7
+        Me.計算の設定値にするBt.Text = "計算の設定値にする()"
+        Me.計算の設定値にするBt.UseVisualStyleBackColor = True
         '
         'レコード空白Bt
         '
@@ -539,14 +539,14 @@ Partial Class E1A_データ前処理F
         Me.Label1.TabIndex = 2
         Me.Label1.Text = "連番       設定者           設定日"
         '
-        '変更追加Tb
+        '変更追加Bt
         '
-        Me.変更追加Tb.Location = New System.Drawing.Point(50, 73)
-        Me.変更追加Tb.Name = "変更追加Tb"
-        Me.変更追加Tb.Size = New System.Drawing.Size(75, 23)
-        Me.変更追加Tb.TabIndex = 1
-        Me.変更追加Tb.Text = "変更追加"
-        Me.変更追加Tb.UseVisualStyleBackColor = True
+        Me.変更追加Bt.Location = New System.Drawing.Point(50, 73)
+        Me.変更追加Bt.Name = "変更追加Bt"
+        Me.変更追加Bt.Size = New System.Drawing.Size(75, 23)
+        Me.変更追加Bt.TabIndex = 1
+        Me.変更追加Bt.Text = "変更追加"
+        Me.変更追加Bt.UseVisualStyleBackColor = True
         '
         'バラ出荷Cb
         '
@@ -694,7 +694,7 @@ Partial Class E1A_データ前処理F
         Me.ClientSize = New System.Drawing.Size(767, 563)
         Me.Controls.Add(Me.画面Ct)
         Me.Controls.Add(Me.著作L)
-        Me.Controls.Add(Me.E1_閉じるTb)
+        Me.Controls.Add(Me.E1_閉じるBt)
         Me.Name = "E1A_データ前処理F"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "EIQ_AIモデル前処理"
@@ -715,7 +715,7 @@ Partial Class E1A_データ前処理F
 
     End Sub
 
-    Friend WithEvents E1_閉じるTb As Button
+    Friend WithEvents E1_閉じるBt As Button
     Friend WithEvents 著作L As Label
     Friend WithEvents 画面Ct As TabControl
     Friend WithEvents 作成開始Tp As TabPage
@@ -745,10 +745,10 @@ Partial Class E1A_データ前処理F
     Friend WithEvents Label2 As Label
     Friend WithEvents MyData_Dgv As DataGridView
     Friend WithEvents 計算ルールGb As GroupBox
-    Friend WithEvents 計算の設定値にするTb As Button
+    Friend WithEvents 計算の設定値にするBt As Button
     Friend WithEvents レコード空白Bt As Button
     Friend WithEvents Label1 As Label
-    Friend WithEvents 変更追加Tb As Button
+    Friend WithEvents 変更追加Bt As Button
     Friend WithEvents バラ出荷Cb As ComboBox
     Friend WithEvents ランクA2Tb As TextBox
     Friend WithEvents 連番Cb As ComboBox

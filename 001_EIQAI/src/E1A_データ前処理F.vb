@@ -72,7 +72,7 @@ Public Class E1A_データ前処理F
 
     End Sub
 
-    Private Sub E1_閉じるTb_Click(sender As Object, e As EventArgs) Handles E1_閉じるTb.Click
+    Private Sub E1_閉じるBt_Click(sender As Object, e As EventArgs) Handles E1_閉じるBt.Click
         Me.Close()
     End Sub
 

@@ -28,7 +28,7 @@ Partial Class E1B_データ前処理F
         Me.メモ1Tb = New System.Windows.Forms.TextBox()
         Me.テーブルアタッチBt = New System.Windows.Forms.Button()
         Me.著作L = New System.Windows.Forms.Label()
-        Me.E1B_閉じるTb = New System.Windows.Forms.Button()
+        Me.E1B_閉じるBt = New System.Windows.Forms.Button()
         Me.メモ5Tb = New System.Windows.Forms.TextBox()
         Me.SuspendLayout()
         '
@@ -86,16 +86,16 @@ Partial Class E1B_データ前処理F
         Me.著作L.TabIndex = 29
         Me.著作L.Text = "著作"
         '
-        'E1B_閉じるTb
+        'E1B_閉じるBt
         '
-        Me.E1B_閉じるTb.BackColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer))
-        Me.E1B_閉じるTb.Location = New System.Drawing.Point(91, 797)
-        Me.E1B_閉じるTb.Margin = New System.Windows.Forms.Padding(5, 4, 5, 4)
-        Me.E1B_閉じるTb.Name = "E1B_閉じるTb"
-        Me.E1B_閉じるTb.Size = New System.Drawing.Size(252, 34)
-        Me.E1B_閉じるTb.TabIndex = 28
-        Me.E1B_閉じるTb.Text = "閉じる"
-        Me.E1B_閉じるTb.UseVisualStyleBackColor = False
+        Me.E1B_閉じるBt.BackColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer))
+        Me.E1B_閉じるBt.Location = New System.Drawing.Point(91, 797)
+        Me.E1B_閉じるBt.Margin = New System.Windows.Forms.Padding(5, 4, 5, 4)
+        Me.E1B_閉じるBt.Name = "E1B_閉じるBt"
+        Me.E1B_閉じるBt.Size = New System.Drawing.Size(252, 34)
+        Me.E1B_閉じるBt.TabIndex = 28
+        Me.E1B_閉じるBt.Text = "閉じる"
+        Me.E1B_閉じるBt.UseVisualStyleBackColor = False
         '
         'メモ5Tb
         '
@@ -111,7 +111,7 @@ Partial Class E1B_データ前処理F
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(1278, 844)
         Me.Controls.Add(Me.著作L)
-        Me.Controls.Add(Me.E1B_閉じるTb)
+        Me.Controls.Add(Me.E1B_閉じるBt)
         Me.Controls.Add(Me.メモ5Tb)
         Me.Controls.Add(Me.メモ4Tb)
         Me.Controls.Add(Me.メモ2Tb)
@@ -131,6 +131,6 @@ Partial Class E1B_データ前処理F
     Friend WithEvents メモ1Tb As TextBox
     Friend WithEvents テーブルアタッチBt As Button
     Friend WithEvents 著作L As Label
-    Friend WithEvents E1B_閉じるTb As Button
+    Friend WithEvents E1B_閉じるBt As Button
     Friend WithEvents メモ5Tb As TextBox
 End Class

@@ -91,7 +91,7 @@ Public Class E1B_データ前処理F
     End Sub
 
 
-    Private Sub E1B_閉じるTb_Click(sender As Object, e As EventArgs) Handles E1B_閉じるTb.Click
+    Private Sub E1B_閉じるBt_Click(sender As Object, e As EventArgs) Handles E1B_閉じるBt.Click
         Close()
     End Sub
 

@@ -24,7 +24,7 @@ Partial Class E3_モデルデータ作成F
     Private Sub InitializeComponent()
         Me.メモ3Tb = New System.Windows.Forms.TextBox()
         Me.メモ2Tb = New System.Windows.Forms.TextBox()
-        Me.継続計算Tb = New System.Windows.Forms.Button()
+        Me.継続計算Bt = New System.Windows.Forms.Button()
         Me.データモデル作成Tc = New System.Windows.Forms.TabControl()
         Me.新規作成Tp = New System.Windows.Forms.TabPage()
         Me.E3_モデルデータ作成実行Bt = New System.Windows.Forms.Button()
@@ -57,16 +57,16 @@ Partial Class E3_モデルデータ作成F
         Me.メモ2Tb.TabIndex = 22
         Me.メモ2Tb.Text = "Escキーを押すと、終了。 次回起動時継続するする"
         '
-        '継続計算Tb
+        '継続計算Bt
         '
-        Me.継続計算Tb.BackColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer))
-        Me.継続計算Tb.Font = New System.Drawing.Font("MS UI Gothic", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
-        Me.継続計算Tb.Location = New System.Drawing.Point(30, 27)
-        Me.継続計算Tb.Name = "継続計算Tb"
-        Me.継続計算Tb.Size = New System.Drawing.Size(154, 23)
-        Me.継続計算Tb.TabIndex = 21
-        Me.継続計算Tb.Text = "継続計算"
-        Me.継続計算Tb.UseVisualStyleBackColor = False
+        Me.継続計算Bt.BackColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer))
+        Me.継続計算Bt.Font = New System.Drawing.Font("MS UI Gothic", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.継続計算Bt.Location = New System.Drawing.Point(30, 27)
+        Me.継続計算Bt.Name = "継続計算Bt"
+        Me.継続計算Bt.Size = New System.Drawing.Size(154, 23)
+        Me.継続計算Bt.TabIndex = 21
+        Me.継続計算Bt.Text = "継続計算"
+        Me.継続計算Bt.UseVisualStyleBackColor = False
         '
         'データモデル作成Tc
         '
@@ -149,7 +149,7 @@ Partial Class E3_モデルデータ作成F
         '
         '継続作成Tp
         '
-        Me.継続作成Tp.Controls.Add(Me.継続計算Tb)
+        Me.継続作成Tp.Controls.Add(Me.継続計算Bt)
         Me.継続作成Tp.Controls.Add(Me.メモ3Tb)
         Me.継続作成Tp.Location = New System.Drawing.Point(4, 22)
         Me.継続作成Tp.Name = "継続作成Tp"
@@ -201,7 +201,7 @@ Partial Class E3_モデルデータ作成F
     End Sub
     Friend WithEvents メモ3Tb As TextBox
     Friend WithEvents メモ2Tb As TextBox
-    Friend WithEvents 継続計算Tb As Button
+    Friend WithEvents 継続計算Bt As Button
     Friend WithEvents データモデル作成Tc As TabControl
     Friend WithEvents 新規作成Tp As TabPage
     Friend WithEvents 継続作成Tp As TabPage
