@@ -159,11 +159,10 @@ Public Class E1B_データ前処理F
     ''' Replaces one table in the target database. It shows a message and stops if either database
     ''' file is missing.
     ''' </summary>
-    Private Sub テーブルアタッチ(Mytebl As String)
+    Private Sub テーブルアタッチ(tableName As String)
 
         Dim sourceDbPath As String = Path.Combine(K1.Tera計算DataPath, "Tera計算.accdb")
         Dim targetDbPath As String = Path.Combine(K1.Tera計算DataPath, "EIQ分析AI化", "EIQ_AIモデル.accdb")
-        Dim tableName As String = Mytebl
 
         If Not File.Exists(sourceDbPath) Then
             MessageBox.Show("ソースDBが見つかりません: " & sourceDbPath, "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -212,11 +211,10 @@ Public Class E1B_データ前処理F
     ''' Imports one table with its own Access instance. Errors are shown in a message box here and
     ''' rethrown, so the caller falls back to its OLE DB copy.
     ''' </summary>
-    Private Sub テーブルアタッチ1(Mytebl As String)
+    Private Sub テーブルアタッチ1(tableName As String)
 
         Dim sourceDbPath As String = Path.Combine(K1.Tera計算DataPath, "Tera計算.accdb")
         Dim targetDbPath As String = Path.Combine(K1.Tera計算DataPath, "EIQ分析AI化", "EIQ_AIモデル.accdb")
-        Dim tableName As String = Mytebl
 
         Dim accApp As New Microsoft.Office.Interop.Access.Application()
 
