@@ -6,7 +6,7 @@ Imports System.Text
 Imports System.IO
 Imports System.Reflection.Emit
 Imports Microsoft.Office.Interop
-Imports PrineVan.手集計1
+Imports PrineVan.AccessDbManager
 Imports Microsoft.Data
 Imports Microsoft.ML
 Imports Microsoft.ML.Data
@@ -275,7 +275,7 @@ Module EiqAnalysisState
             createTableSQL.Append(ランクD & " As ランクD ")      'EIQ_Dランク
             createTableSQL.Append("INTO My_DATA11;")
             ' SQL文をデータベースで実行
-            手集計1.SQL実行(createTableSQL.ToString())
+            AccessDbManager.SQL実行(createTableSQL.ToString())
         Catch ex As Exception
             MsgBox("My_DATA1テーブル作成でエラー: " & ex.Message)
         End Try
@@ -314,7 +314,7 @@ Module EiqAnalysisState
 
     Sub My_DATA2作成()
         ' 既存のテーブルを削除（存在しない場合はエラーを無視）
-        手集計1.DEL_table("My_DATA2*")
+        AccessDbManager.DEL_table("My_DATA2*")
 
         Dim connectionString As String = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & MyDB & ";"
 

@@ -351,7 +351,7 @@ Partial Public Class PrineVanFrom
         EiqAnalysisState.MyDB = Path.Combine(EiqAnalysisState.Dat保存Path, "EIQ_AIモデル.accdb")
 
         Dim Com As Integer = 500 'バグ対策で500件毎にデータの削除箇所作成
-        手集計1.Access最適化(EiqAnalysisState.MyDB, Com)
+        AccessDbManager.Access最適化(EiqAnalysisState.MyDB, Com)
         Try
 
             ' ML.NETコンテキスト初期化

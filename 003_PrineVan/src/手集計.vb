@@ -7,7 +7,7 @@ Module 手集計
     ''' table not to exist when it runs.
     ''' </summary>
     Public Sub T300_E乱数(ByVal ETable As String)
-        手集計1.DEL_table("T300_E*")
+        AccessDbManager.DEL_table("T300_E*")
         MySQL = "SELECT
                     " & ETable & ".順位,
                     " & ETable & ".出荷先,
@@ -39,7 +39,7 @@ Module 手集計
     ''' Builds T300_I乱数 for items in the same two steps as T300_E乱数.
     ''' </summary>
     Public Sub T300_I乱数(ByVal ITable As String)
-        手集計1.DEL_table("T300_I*")
+        AccessDbManager.DEL_table("T300_I*")
 
         MySQL = "SELECT " & ITable & ".順位, 
                         " & ITable & ".[アイテム], 
@@ -128,7 +128,7 @@ Module 手集計
     ''' Needs Q350_計算対象1 from T350_計算対象1, and T300_I乱数.
     ''' </summary>
     Public Sub T350_計算対象2(ByVal I採用判定値 As Double)
-        手集計1.DEL_table("T350*")
+        AccessDbManager.DEL_table("T350*")
 
         ' Joins on the original アイテム but outputs 出荷先1 and アイテム1, so the 'A' rows of customers and
         ' items stay separate groups in later totals. Each view line pairs with every item row
@@ -161,9 +161,9 @@ Module 手集計
 
     End Sub
     Public Sub T350_計算対象作成()
-        手集計1.DEL_table("T780*")
-        手集計1.DEL_table("T800*")
-        手集計1.DEL_table("T350*")
+        AccessDbManager.DEL_table("T780*")
+        AccessDbManager.DEL_table("T800*")
+        AccessDbManager.DEL_table("T350*")
 
 
         ' Takes only customers whose 判定 is 'Yes'. T300_E乱数 writes '' there, so nothing is taken
@@ -217,7 +217,7 @@ Module 手集計
     ''' Needs T350_計算対象 with 出荷先 and PL columns.
     ''' </summary>
     Public Sub T360_全出荷E集計()
-        手集計1.DEL_table("T360_全出荷E*")
+        AccessDbManager.DEL_table("T360_全出荷E*")
         ' 1) T360_全出荷E集計テーブル作成
         MySQL = "SELECT 出荷先, Sum(PL) AS PL合計 INTO [T360_全出荷E集計] FROM T350_計算対象 GROUP BY 出荷先"
         SQL実行(MySQL)
@@ -355,7 +355,7 @@ Module 手集計
     ''' writes the result to PLIランク.
     ''' </summary>
     Public Sub T360_全出荷I集計()
-        手集計1.DEL_table("T360_全出荷I*")
+        AccessDbManager.DEL_table("T360_全出荷I*")
         ' 1) T360_全出荷I集計テーブル作成
         MySQL = "SELECT アイテム, Sum(PL) AS PL合計 INTO [T360_全出荷I集計] FROM T350_計算対象 GROUP BY アイテム"
         SQL実行(MySQL)
@@ -474,7 +474,7 @@ Module 手集計
     ''' </summary>
     Public Sub T400_クロス集計()
 
-        手集計1.DEL_table("T400*")
+        AccessDbManager.DEL_table("T400*")
 
         ' Lines with a NULL rank form their own groups. Count(行連番) skips NULL 行連番, so rows without
         ' a line add nothing to 行数.
@@ -745,7 +745,7 @@ Module 手集計
     ''' reach the caller.
     ''' </summary>
     Private Sub T600_手計算作成()
-        手集計1.DEL_table("T600*")
+        AccessDbManager.DEL_table("T600*")
 
         モデル連番 = 1
         Dim cs As String = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & MyDB

@@ -7,7 +7,7 @@ Module 手集計2
     ''' </summary>
     Public Sub T300_E乱数(E採用判定値 As Double)
 
-        手集計1.DEL_table("T300_E*")
+        AccessDbManager.DEL_table("T300_E*")
         'T160_全出荷E集計から乱数と判定
 
         EiqAnalysisState.MySQL = "SELECT
@@ -21,7 +21,7 @@ Module 手集計2
                     T300_E乱数
                 FROM
                     T160_全出荷E集計;"
-        手集計1.SQL実行(EiqAnalysisState.MySQL)
+        AccessDbManager.SQL実行(EiqAnalysisState.MySQL)
 
         'E採用判定
         EiqAnalysisState.MySQL = "INSERT INTO T300_E乱数 ( 順位, 出荷先, 出荷先1, 乱数, 判定, ランク ) 
@@ -29,13 +29,13 @@ Module 手集計2
                         IIf([T160_全出荷E集計]![乱数]+1<=" & E採用判定値 & ",'Yes','No') AS 判定, '未定' AS ランク
                     FROM T160_全出荷E集計;"
 
-        手集計1.SQL実行(EiqAnalysisState.MySQL)
+        AccessDbManager.SQL実行(EiqAnalysisState.MySQL)
 
     End Sub
 
     Public Sub T300_I乱数(I採用判定値 As Double)
 
-        手集計1.DEL_table("T300_I*")
+        AccessDbManager.DEL_table("T300_I*")
 
         ' Only the original rows store the cut-off in I採用判定値; the 'A' copies appended below leave
         ' it empty.
@@ -43,14 +43,14 @@ Module 手集計2
                         T160_全出荷I集計.乱数, " & I採用判定値 & " AS I採用判定値, IIf([T160_全出荷I集計]![乱数]<=" & I採用判定値 & ",'Yes','No') AS I判定, '未定' AS ランク 
                     INTO T300_I乱数
                     FROM T160_全出荷I集計;"
-        手集計1.SQL実行(EiqAnalysisState.MySQL)
+        AccessDbManager.SQL実行(EiqAnalysisState.MySQL)
 
         'I採用判定
         EiqAnalysisState.MySQL = "INSERT INTO T300_I乱数 ( 順位, アイテム, アイテム1, 乱数, I判定, ランク ) 
                     SELECT T160_全出荷I集計.順位, T160_全出荷I集計.[アイテム], 'A' & [アイテム] AS アイテム1, [乱数]+1 AS 乱数1, 
                         IIf([T160_全出荷I集計]![乱数]+1<=" & I採用判定値 & ",'Yes','No') AS I判定, '未定' AS ランク
                     FROM T160_全出荷I集計;"
-        手集計1.SQL実行(EiqAnalysisState.MySQL)
+        AccessDbManager.SQL実行(EiqAnalysisState.MySQL)
 
     End Sub
 
@@ -58,8 +58,8 @@ Module 手集計2
     ''' Reads T300_E乱数 and T300_I乱数, so both must be built first.
     ''' </summary>
     Public Sub T800_計算対象作成()
-        手集計1.DEL_table("T780*")
-        手集計1.DEL_table("T800*")
+        AccessDbManager.DEL_table("T780*")
+        AccessDbManager.DEL_table("T800*")
 
         ' Adopted 'A' copies repeat the same T200 lines under the prefixed destination name.
         EiqAnalysisState.MySQL = "SELECT
@@ -79,7 +79,7 @@ Module 手集計2
                         INNER JOIN T200 ON T300_E乱数.出荷先 = T200.出荷先
                     WHERE
                         (((T300_E乱数.判定) = 'Yes'));"
-        手集計1.SQL実行(EiqAnalysisState.MySQL)
+        AccessDbManager.SQL実行(EiqAnalysisState.MySQL)
 
         ' LEFT JOIN keeps an adopted item even when no adopted destination ordered it, giving one
         ' row with empty destination and quantities.
@@ -100,7 +100,7 @@ Module 手集計2
                         LEFT JOIN T780_採用出荷先 ON T300_I乱数.[アイテム] = T780_採用出荷先.[アイテム]
                     WHERE
                         (((T300_I乱数.I判定) = 'Yes'));"
-        手集計1.SQL実行(EiqAnalysisState.MySQL)
+        AccessDbManager.SQL実行(EiqAnalysisState.MySQL)
 
     End Sub
 

@@ -3,7 +3,7 @@ Imports System.Data.OleDb
 Imports System.IO
 
 Imports System.Runtime.InteropServices
-Module 手集計1
+Module AccessDbManager
     ''' <summary>
     ''' Any existing file at Mydb is deleted first, so the new database always starts empty; a blank
     ''' path throws before anything is touched.
