@@ -40,7 +40,7 @@ Partial Class PrineVanFrom
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents 予測計算1Gb As System.Windows.Forms.GroupBox
     Friend WithEvents Label2 As System.Windows.Forms.Label
-    Friend WithEvents 従来計算Cb As System.Windows.Forms.GroupBox
+    Friend WithEvents 従来計算Gb As System.Windows.Forms.GroupBox
     Friend WithEvents AI予測従来計算出荷先Dgv As System.Windows.Forms.DataGridView
     Friend WithEvents 抽出_従来計算アイテムTb As System.Windows.Forms.TextBox
     Friend WithEvents 分析日L As System.Windows.Forms.Label
@@ -59,14 +59,14 @@ Partial Class PrineVanFrom
     Friend WithEvents アイテム数2Tb As System.Windows.Forms.TextBox
     Friend WithEvents 予測計算2Gb As System.Windows.Forms.GroupBox
     Friend WithEvents AI予測EIQマトリクス表_複写Dgv As System.Windows.Forms.DataGridView
-    Friend WithEvents AiInputIaiTextBox As System.Windows.Forms.TextBox
-    Friend WithEvents AiInputEdTextBox As System.Windows.Forms.TextBox
-    Friend WithEvents AiInputIbTextBox As System.Windows.Forms.TextBox
-    Friend WithEvents AiInputIdTextBox As System.Windows.Forms.TextBox
-    Friend WithEvents AiInputEbTextBox As System.Windows.Forms.TextBox
-    Friend WithEvents AiInputEkkTextBox As System.Windows.Forms.TextBox
-    Friend WithEvents AiInputEa2TextBox As System.Windows.Forms.TextBox
-    Friend WithEvents AiInputEaiTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents AI_IAI_Tb As System.Windows.Forms.TextBox
+    Friend WithEvents AI_ED_Tb As System.Windows.Forms.TextBox
+    Friend WithEvents AI_IB_Tb As System.Windows.Forms.TextBox
+    Friend WithEvents AI_ID_Tb As System.Windows.Forms.TextBox
+    Friend WithEvents AI_EB_Tb As System.Windows.Forms.TextBox
+    Friend WithEvents AI_EKK_Tb As System.Windows.Forms.TextBox
+    Friend WithEvents AI_EA2_Tb As System.Windows.Forms.TextBox
+    Friend WithEvents AI_EAI_Tb As System.Windows.Forms.TextBox
     Friend WithEvents TextBox12 As System.Windows.Forms.TextBox
     Friend WithEvents TextBox7 As System.Windows.Forms.TextBox
 End Class

@@ -56,7 +56,7 @@ Partial Class PrineVanFrom
         Me.EIQマトリクス表実行Bt = New System.Windows.Forms.Button()
         Me.AI予測従来計算Tp = New System.Windows.Forms.TabPage()
         Me.Label2 = New System.Windows.Forms.Label()
-        Me.従来計算Cb = New System.Windows.Forms.GroupBox()
+        Me.従来計算Gb = New System.Windows.Forms.GroupBox()
         Me.AI予測従来計算出荷先Dgv = New System.Windows.Forms.DataGridView()
         Me.抽出_従来計算アイテムTb = New System.Windows.Forms.TextBox()
         Me.分析日L = New System.Windows.Forms.Label()
@@ -66,7 +66,7 @@ Partial Class PrineVanFrom
         Me.PrineVan_Tc = New System.Windows.Forms.TabControl()
         Me.AI予測計算Tp = New System.Windows.Forms.TabPage()
         Me.AI予測と実計算比較Tp = New System.Windows.Forms.TabPage()
-        Me.EI変更Tb = New System.Windows.Forms.Button()
+        Me.EI変更Bt = New System.Windows.Forms.Button()
         Me.比較開始Bt = New System.Windows.Forms.Button()
         Me.Panel1 = New System.Windows.Forms.Panel()
         Me.Label7 = New System.Windows.Forms.Label()
@@ -104,20 +104,20 @@ Partial Class PrineVanFrom
         Me.実_IKK_Tb = New System.Windows.Forms.TextBox()
         Me.予測計算2Gb = New System.Windows.Forms.GroupBox()
         Me.AI予測EIQマトリクス表_複写Dgv = New System.Windows.Forms.DataGridView()
-        Me.AiInputIaiTextBox = New System.Windows.Forms.TextBox()
-        Me.AiInputEdTextBox = New System.Windows.Forms.TextBox()
-        Me.AiInputIbTextBox = New System.Windows.Forms.TextBox()
-        Me.AiInputIdTextBox = New System.Windows.Forms.TextBox()
-        Me.AiInputEbTextBox = New System.Windows.Forms.TextBox()
-        Me.AiInputEkkTextBox = New System.Windows.Forms.TextBox()
-        Me.AiInputEa2TextBox = New System.Windows.Forms.TextBox()
-        Me.AiInputEaiTextBox = New System.Windows.Forms.TextBox()
+        Me.AI_IAI_Tb = New System.Windows.Forms.TextBox()
+        Me.AI_ED_Tb = New System.Windows.Forms.TextBox()
+        Me.AI_IB_Tb = New System.Windows.Forms.TextBox()
+        Me.AI_ID_Tb = New System.Windows.Forms.TextBox()
+        Me.AI_EB_Tb = New System.Windows.Forms.TextBox()
+        Me.AI_EKK_Tb = New System.Windows.Forms.TextBox()
+        Me.AI_EA2_Tb = New System.Windows.Forms.TextBox()
+        Me.AI_EAI_Tb = New System.Windows.Forms.TextBox()
         Me.TextBox12 = New System.Windows.Forms.TextBox()
         Me.TextBox7 = New System.Windows.Forms.TextBox()
-        Me.AiIcTextBox = New System.Windows.Forms.TextBox()
-        Me.AiEcTextBox = New System.Windows.Forms.TextBox()
-        Me.AiIa2TextBox = New System.Windows.Forms.TextBox()
-        Me.AiIkkTextBox = New System.Windows.Forms.TextBox()
+        Me.AI_IC_Tb = New System.Windows.Forms.TextBox()
+        Me.AI_EC_Tb = New System.Windows.Forms.TextBox()
+        Me.AI_IA2_Tb = New System.Windows.Forms.TextBox()
+        Me.AI_IKK_Tb = New System.Windows.Forms.TextBox()
         Me.表示チェック2Gb = New System.Windows.Forms.GroupBox()
         Me.Label6 = New System.Windows.Forms.Label()
         Me.抽出_出庫回数2Rb = New System.Windows.Forms.RadioButton()
@@ -137,7 +137,7 @@ Partial Class PrineVanFrom
         CType(Me.AI予測EIQマトリクス表Dgv, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.表示チェック1Gb.SuspendLayout()
         Me.AI予測従来計算Tp.SuspendLayout()
-        Me.従来計算Cb.SuspendLayout()
+        Me.従来計算Gb.SuspendLayout()
         CType(Me.AI予測従来計算出荷先Dgv, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.AI予測従来計算アイテムDgv, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.PrineVan_Tc.SuspendLayout()
@@ -648,7 +648,7 @@ Partial Class PrineVanFrom
         'AI予測従来計算Tp
         '
         Me.AI予測従来計算Tp.Controls.Add(Me.Label2)
-        Me.AI予測従来計算Tp.Controls.Add(Me.従来計算Cb)
+        Me.AI予測従来計算Tp.Controls.Add(Me.従来計算Gb)
         Me.AI予測従来計算Tp.Location = New System.Drawing.Point(4, 28)
         Me.AI予測従来計算Tp.Margin = New System.Windows.Forms.Padding(5, 4, 5, 4)
         Me.AI予測従来計算Tp.Name = "AI予測従来計算Tp"
@@ -669,23 +669,23 @@ Partial Class PrineVanFrom
         Me.Label2.TabIndex = 49
         Me.Label2.Text = "AI予測より得られた"
         '
-        '従来計算Cb
+        '従来計算Gb
         '
-        Me.従来計算Cb.BackColor = System.Drawing.Color.SkyBlue
-        Me.従来計算Cb.Controls.Add(Me.AI予測従来計算出荷先Dgv)
-        Me.従来計算Cb.Controls.Add(Me.抽出_従来計算アイテムTb)
-        Me.従来計算Cb.Controls.Add(Me.分析日L)
-        Me.従来計算Cb.Controls.Add(Me.AI予測従来計算アイテムDgv)
-        Me.従来計算Cb.Controls.Add(Me.抽出_従来計算出荷先Tb)
-        Me.従来計算Cb.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
-        Me.従来計算Cb.Location = New System.Drawing.Point(10, 54)
-        Me.従来計算Cb.Margin = New System.Windows.Forms.Padding(5, 4, 5, 4)
-        Me.従来計算Cb.Name = "従来計算Cb"
-        Me.従来計算Cb.Padding = New System.Windows.Forms.Padding(5, 4, 5, 4)
-        Me.従来計算Cb.Size = New System.Drawing.Size(1267, 716)
-        Me.従来計算Cb.TabIndex = 48
-        Me.従来計算Cb.TabStop = False
-        Me.従来計算Cb.Text = "従来計算（ABC分析応用）"
+        Me.従来計算Gb.BackColor = System.Drawing.Color.SkyBlue
+        Me.従来計算Gb.Controls.Add(Me.AI予測従来計算出荷先Dgv)
+        Me.従来計算Gb.Controls.Add(Me.抽出_従来計算アイテムTb)
+        Me.従来計算Gb.Controls.Add(Me.分析日L)
+        Me.従来計算Gb.Controls.Add(Me.AI予測従来計算アイテムDgv)
+        Me.従来計算Gb.Controls.Add(Me.抽出_従来計算出荷先Tb)
+        Me.従来計算Gb.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.従来計算Gb.Location = New System.Drawing.Point(10, 54)
+        Me.従来計算Gb.Margin = New System.Windows.Forms.Padding(5, 4, 5, 4)
+        Me.従来計算Gb.Name = "従来計算Gb"
+        Me.従来計算Gb.Padding = New System.Windows.Forms.Padding(5, 4, 5, 4)
+        Me.従来計算Gb.Size = New System.Drawing.Size(1267, 716)
+        Me.従来計算Gb.TabIndex = 48
+        Me.従来計算Gb.TabStop = False
+        Me.従来計算Gb.Text = "従来計算（ABC分析応用）"
         '
         'AI予測従来計算出荷先Dgv
         '
@@ -782,7 +782,7 @@ Partial Class PrineVanFrom
         '
         'AI予測と実計算比較Tp
         '
-        Me.AI予測と実計算比較Tp.Controls.Add(Me.EI変更Tb)
+        Me.AI予測と実計算比較Tp.Controls.Add(Me.EI変更Bt)
         Me.AI予測と実計算比較Tp.Controls.Add(Me.比較開始Bt)
         Me.AI予測と実計算比較Tp.Controls.Add(Me.Panel1)
         Me.AI予測と実計算比較Tp.Controls.Add(Me.表示チェック2Gb)
@@ -799,16 +799,16 @@ Partial Class PrineVanFrom
         Me.AI予測と実計算比較Tp.Text = "AI予測と実計算比較"
         Me.AI予測と実計算比較Tp.UseVisualStyleBackColor = True
         '
-        'EI変更Tb
+        'EI変更Bt
         '
-        Me.EI変更Tb.BackColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer))
-        Me.EI変更Tb.Font = New System.Drawing.Font("MS UI Gothic", 10.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
-        Me.EI変更Tb.Location = New System.Drawing.Point(1007, 58)
-        Me.EI変更Tb.Name = "EI変更Tb"
-        Me.EI変更Tb.Size = New System.Drawing.Size(253, 38)
-        Me.EI変更Tb.TabIndex = 61
-        Me.EI変更Tb.Text = "E・I 変更"
-        Me.EI変更Tb.UseVisualStyleBackColor = False
+        Me.EI変更Bt.BackColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer))
+        Me.EI変更Bt.Font = New System.Drawing.Font("MS UI Gothic", 10.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.EI変更Bt.Location = New System.Drawing.Point(1007, 58)
+        Me.EI変更Bt.Name = "EI変更Bt"
+        Me.EI変更Bt.Size = New System.Drawing.Size(253, 38)
+        Me.EI変更Bt.TabIndex = 61
+        Me.EI変更Bt.Text = "E・I 変更"
+        Me.EI変更Bt.UseVisualStyleBackColor = False
         '
         '比較開始Bt
         '
@@ -1238,20 +1238,20 @@ Partial Class PrineVanFrom
         '予測計算2Gb
         '
         Me.予測計算2Gb.Controls.Add(Me.AI予測EIQマトリクス表_複写Dgv)
-        Me.予測計算2Gb.Controls.Add(Me.AiInputIaiTextBox)
-        Me.予測計算2Gb.Controls.Add(Me.AiInputEdTextBox)
-        Me.予測計算2Gb.Controls.Add(Me.AiInputIbTextBox)
-        Me.予測計算2Gb.Controls.Add(Me.AiInputIdTextBox)
-        Me.予測計算2Gb.Controls.Add(Me.AiInputEbTextBox)
-        Me.予測計算2Gb.Controls.Add(Me.AiInputEkkTextBox)
-        Me.予測計算2Gb.Controls.Add(Me.AiInputEa2TextBox)
-        Me.予測計算2Gb.Controls.Add(Me.AiInputEaiTextBox)
+        Me.予測計算2Gb.Controls.Add(Me.AI_IAI_Tb)
+        Me.予測計算2Gb.Controls.Add(Me.AI_ED_Tb)
+        Me.予測計算2Gb.Controls.Add(Me.AI_IB_Tb)
+        Me.予測計算2Gb.Controls.Add(Me.AI_ID_Tb)
+        Me.予測計算2Gb.Controls.Add(Me.AI_EB_Tb)
+        Me.予測計算2Gb.Controls.Add(Me.AI_EKK_Tb)
+        Me.予測計算2Gb.Controls.Add(Me.AI_EA2_Tb)
+        Me.予測計算2Gb.Controls.Add(Me.AI_EAI_Tb)
         Me.予測計算2Gb.Controls.Add(Me.TextBox12)
         Me.予測計算2Gb.Controls.Add(Me.TextBox7)
-        Me.予測計算2Gb.Controls.Add(Me.AiIcTextBox)
-        Me.予測計算2Gb.Controls.Add(Me.AiEcTextBox)
-        Me.予測計算2Gb.Controls.Add(Me.AiIa2TextBox)
-        Me.予測計算2Gb.Controls.Add(Me.AiIkkTextBox)
+        Me.予測計算2Gb.Controls.Add(Me.AI_IC_Tb)
+        Me.予測計算2Gb.Controls.Add(Me.AI_EC_Tb)
+        Me.予測計算2Gb.Controls.Add(Me.AI_IA2_Tb)
+        Me.予測計算2Gb.Controls.Add(Me.AI_IKK_Tb)
         Me.予測計算2Gb.Location = New System.Drawing.Point(28, 16)
         Me.予測計算2Gb.Margin = New System.Windows.Forms.Padding(5, 4, 5, 4)
         Me.予測計算2Gb.Name = "予測計算2Gb"
@@ -1290,85 +1290,85 @@ Partial Class PrineVanFrom
         Me.AI予測EIQマトリクス表_複写Dgv.Size = New System.Drawing.Size(988, 224)
         Me.AI予測EIQマトリクス表_複写Dgv.TabIndex = 42
         '
-        'AiInputIaiTextBox
+        'AI_IAI_Tb
         '
-        Me.AiInputIaiTextBox.Location = New System.Drawing.Point(330, 24)
-        Me.AiInputIaiTextBox.Margin = New System.Windows.Forms.Padding(5, 4, 5, 4)
-        Me.AiInputIaiTextBox.Name = "AiInputIaiTextBox"
-        Me.AiInputIaiTextBox.ReadOnly = True
-        Me.AiInputIaiTextBox.Size = New System.Drawing.Size(59, 25)
-        Me.AiInputIaiTextBox.TabIndex = 49
-        Me.AiInputIaiTextBox.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.AI_IAI_Tb.Location = New System.Drawing.Point(330, 24)
+        Me.AI_IAI_Tb.Margin = New System.Windows.Forms.Padding(5, 4, 5, 4)
+        Me.AI_IAI_Tb.Name = "AI_IAI_Tb"
+        Me.AI_IAI_Tb.ReadOnly = True
+        Me.AI_IAI_Tb.Size = New System.Drawing.Size(59, 25)
+        Me.AI_IAI_Tb.TabIndex = 49
+        Me.AI_IAI_Tb.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
-        'AiInputEdTextBox
+        'AI_ED_Tb
         '
-        Me.AiInputEdTextBox.Location = New System.Drawing.Point(33, 220)
-        Me.AiInputEdTextBox.Margin = New System.Windows.Forms.Padding(5, 4, 5, 4)
-        Me.AiInputEdTextBox.Name = "AiInputEdTextBox"
-        Me.AiInputEdTextBox.ReadOnly = True
-        Me.AiInputEdTextBox.Size = New System.Drawing.Size(104, 25)
-        Me.AiInputEdTextBox.TabIndex = 55
-        Me.AiInputEdTextBox.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.AI_ED_Tb.Location = New System.Drawing.Point(33, 220)
+        Me.AI_ED_Tb.Margin = New System.Windows.Forms.Padding(5, 4, 5, 4)
+        Me.AI_ED_Tb.Name = "AI_ED_Tb"
+        Me.AI_ED_Tb.ReadOnly = True
+        Me.AI_ED_Tb.Size = New System.Drawing.Size(104, 25)
+        Me.AI_ED_Tb.TabIndex = 55
+        Me.AI_ED_Tb.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
-        'AiInputIbTextBox
+        'AI_IB_Tb
         '
-        Me.AiInputIbTextBox.Location = New System.Drawing.Point(613, 26)
-        Me.AiInputIbTextBox.Margin = New System.Windows.Forms.Padding(5, 4, 5, 4)
-        Me.AiInputIbTextBox.Name = "AiInputIbTextBox"
-        Me.AiInputIbTextBox.ReadOnly = True
-        Me.AiInputIbTextBox.Size = New System.Drawing.Size(59, 25)
-        Me.AiInputIbTextBox.TabIndex = 43
-        Me.AiInputIbTextBox.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.AI_IB_Tb.Location = New System.Drawing.Point(613, 26)
+        Me.AI_IB_Tb.Margin = New System.Windows.Forms.Padding(5, 4, 5, 4)
+        Me.AI_IB_Tb.Name = "AI_IB_Tb"
+        Me.AI_IB_Tb.ReadOnly = True
+        Me.AI_IB_Tb.Size = New System.Drawing.Size(59, 25)
+        Me.AI_IB_Tb.TabIndex = 43
+        Me.AI_IB_Tb.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
-        'AiInputIdTextBox
+        'AI_ID_Tb
         '
-        Me.AiInputIdTextBox.Location = New System.Drawing.Point(897, 24)
-        Me.AiInputIdTextBox.Margin = New System.Windows.Forms.Padding(5, 4, 5, 4)
-        Me.AiInputIdTextBox.Name = "AiInputIdTextBox"
-        Me.AiInputIdTextBox.ReadOnly = True
-        Me.AiInputIdTextBox.Size = New System.Drawing.Size(59, 25)
-        Me.AiInputIdTextBox.TabIndex = 50
-        Me.AiInputIdTextBox.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.AI_ID_Tb.Location = New System.Drawing.Point(897, 24)
+        Me.AI_ID_Tb.Margin = New System.Windows.Forms.Padding(5, 4, 5, 4)
+        Me.AI_ID_Tb.Name = "AI_ID_Tb"
+        Me.AI_ID_Tb.ReadOnly = True
+        Me.AI_ID_Tb.Size = New System.Drawing.Size(59, 25)
+        Me.AI_ID_Tb.TabIndex = 50
+        Me.AI_ID_Tb.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
-        'AiInputEbTextBox
+        'AI_EB_Tb
         '
-        Me.AiInputEbTextBox.Location = New System.Drawing.Point(33, 158)
-        Me.AiInputEbTextBox.Margin = New System.Windows.Forms.Padding(5, 4, 5, 4)
-        Me.AiInputEbTextBox.Name = "AiInputEbTextBox"
-        Me.AiInputEbTextBox.ReadOnly = True
-        Me.AiInputEbTextBox.Size = New System.Drawing.Size(104, 25)
-        Me.AiInputEbTextBox.TabIndex = 48
-        Me.AiInputEbTextBox.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.AI_EB_Tb.Location = New System.Drawing.Point(33, 158)
+        Me.AI_EB_Tb.Margin = New System.Windows.Forms.Padding(5, 4, 5, 4)
+        Me.AI_EB_Tb.Name = "AI_EB_Tb"
+        Me.AI_EB_Tb.ReadOnly = True
+        Me.AI_EB_Tb.Size = New System.Drawing.Size(104, 25)
+        Me.AI_EB_Tb.TabIndex = 48
+        Me.AI_EB_Tb.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
-        'AiInputEkkTextBox
+        'AI_EKK_Tb
         '
-        Me.AiInputEkkTextBox.Location = New System.Drawing.Point(35, 252)
-        Me.AiInputEkkTextBox.Margin = New System.Windows.Forms.Padding(5, 4, 5, 4)
-        Me.AiInputEkkTextBox.Name = "AiInputEkkTextBox"
-        Me.AiInputEkkTextBox.ReadOnly = True
-        Me.AiInputEkkTextBox.Size = New System.Drawing.Size(104, 25)
-        Me.AiInputEkkTextBox.TabIndex = 54
-        Me.AiInputEkkTextBox.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.AI_EKK_Tb.Location = New System.Drawing.Point(35, 252)
+        Me.AI_EKK_Tb.Margin = New System.Windows.Forms.Padding(5, 4, 5, 4)
+        Me.AI_EKK_Tb.Name = "AI_EKK_Tb"
+        Me.AI_EKK_Tb.ReadOnly = True
+        Me.AI_EKK_Tb.Size = New System.Drawing.Size(104, 25)
+        Me.AI_EKK_Tb.TabIndex = 54
+        Me.AI_EKK_Tb.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
-        'AiInputEa2TextBox
+        'AI_EA2_Tb
         '
-        Me.AiInputEa2TextBox.Location = New System.Drawing.Point(33, 126)
-        Me.AiInputEa2TextBox.Margin = New System.Windows.Forms.Padding(5, 4, 5, 4)
-        Me.AiInputEa2TextBox.Name = "AiInputEa2TextBox"
-        Me.AiInputEa2TextBox.ReadOnly = True
-        Me.AiInputEa2TextBox.Size = New System.Drawing.Size(104, 25)
-        Me.AiInputEa2TextBox.TabIndex = 51
-        Me.AiInputEa2TextBox.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.AI_EA2_Tb.Location = New System.Drawing.Point(33, 126)
+        Me.AI_EA2_Tb.Margin = New System.Windows.Forms.Padding(5, 4, 5, 4)
+        Me.AI_EA2_Tb.Name = "AI_EA2_Tb"
+        Me.AI_EA2_Tb.ReadOnly = True
+        Me.AI_EA2_Tb.Size = New System.Drawing.Size(104, 25)
+        Me.AI_EA2_Tb.TabIndex = 51
+        Me.AI_EA2_Tb.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
-        'AiInputEaiTextBox
+        'AI_EAI_Tb
         '
-        Me.AiInputEaiTextBox.Location = New System.Drawing.Point(33, 94)
-        Me.AiInputEaiTextBox.Margin = New System.Windows.Forms.Padding(5, 4, 5, 4)
-        Me.AiInputEaiTextBox.Name = "AiInputEaiTextBox"
-        Me.AiInputEaiTextBox.ReadOnly = True
-        Me.AiInputEaiTextBox.Size = New System.Drawing.Size(104, 25)
-        Me.AiInputEaiTextBox.TabIndex = 56
-        Me.AiInputEaiTextBox.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.AI_EAI_Tb.Location = New System.Drawing.Point(33, 94)
+        Me.AI_EAI_Tb.Margin = New System.Windows.Forms.Padding(5, 4, 5, 4)
+        Me.AI_EAI_Tb.Name = "AI_EAI_Tb"
+        Me.AI_EAI_Tb.ReadOnly = True
+        Me.AI_EAI_Tb.Size = New System.Drawing.Size(104, 25)
+        Me.AI_EAI_Tb.TabIndex = 56
+        Me.AI_EAI_Tb.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
         'TextBox12
         '
@@ -1391,45 +1391,45 @@ Partial Class PrineVanFrom
         Me.TextBox7.Text = "出荷先数"
         Me.TextBox7.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         '
-        'AiIcTextBox
+        'AI_IC_Tb
         '
-        Me.AiIcTextBox.Location = New System.Drawing.Point(755, 24)
-        Me.AiIcTextBox.Margin = New System.Windows.Forms.Padding(5, 4, 5, 4)
-        Me.AiIcTextBox.Name = "AiIcTextBox"
-        Me.AiIcTextBox.ReadOnly = True
-        Me.AiIcTextBox.Size = New System.Drawing.Size(59, 25)
-        Me.AiIcTextBox.TabIndex = 46
-        Me.AiIcTextBox.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.AI_IC_Tb.Location = New System.Drawing.Point(755, 24)
+        Me.AI_IC_Tb.Margin = New System.Windows.Forms.Padding(5, 4, 5, 4)
+        Me.AI_IC_Tb.Name = "AI_IC_Tb"
+        Me.AI_IC_Tb.ReadOnly = True
+        Me.AI_IC_Tb.Size = New System.Drawing.Size(59, 25)
+        Me.AI_IC_Tb.TabIndex = 46
+        Me.AI_IC_Tb.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
-        'AiEcTextBox
+        'AI_EC_Tb
         '
-        Me.AiEcTextBox.Location = New System.Drawing.Point(33, 189)
-        Me.AiEcTextBox.Margin = New System.Windows.Forms.Padding(5, 4, 5, 4)
-        Me.AiEcTextBox.Name = "AiEcTextBox"
-        Me.AiEcTextBox.ReadOnly = True
-        Me.AiEcTextBox.Size = New System.Drawing.Size(104, 25)
-        Me.AiEcTextBox.TabIndex = 53
-        Me.AiEcTextBox.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.AI_EC_Tb.Location = New System.Drawing.Point(33, 189)
+        Me.AI_EC_Tb.Margin = New System.Windows.Forms.Padding(5, 4, 5, 4)
+        Me.AI_EC_Tb.Name = "AI_EC_Tb"
+        Me.AI_EC_Tb.ReadOnly = True
+        Me.AI_EC_Tb.Size = New System.Drawing.Size(104, 25)
+        Me.AI_EC_Tb.TabIndex = 53
+        Me.AI_EC_Tb.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
-        'AiIa2TextBox
+        'AI_IA2_Tb
         '
-        Me.AiIa2TextBox.Location = New System.Drawing.Point(472, 24)
-        Me.AiIa2TextBox.Margin = New System.Windows.Forms.Padding(5, 4, 5, 4)
-        Me.AiIa2TextBox.Name = "AiIa2TextBox"
-        Me.AiIa2TextBox.ReadOnly = True
-        Me.AiIa2TextBox.Size = New System.Drawing.Size(59, 25)
-        Me.AiIa2TextBox.TabIndex = 52
-        Me.AiIa2TextBox.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.AI_IA2_Tb.Location = New System.Drawing.Point(472, 24)
+        Me.AI_IA2_Tb.Margin = New System.Windows.Forms.Padding(5, 4, 5, 4)
+        Me.AI_IA2_Tb.Name = "AI_IA2_Tb"
+        Me.AI_IA2_Tb.ReadOnly = True
+        Me.AI_IA2_Tb.Size = New System.Drawing.Size(59, 25)
+        Me.AI_IA2_Tb.TabIndex = 52
+        Me.AI_IA2_Tb.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
-        'AiIkkTextBox
+        'AI_IKK_Tb
         '
-        Me.AiIkkTextBox.Location = New System.Drawing.Point(1038, 24)
-        Me.AiIkkTextBox.Margin = New System.Windows.Forms.Padding(5, 4, 5, 4)
-        Me.AiIkkTextBox.Name = "AiIkkTextBox"
-        Me.AiIkkTextBox.ReadOnly = True
-        Me.AiIkkTextBox.Size = New System.Drawing.Size(59, 25)
-        Me.AiIkkTextBox.TabIndex = 45
-        Me.AiIkkTextBox.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.AI_IKK_Tb.Location = New System.Drawing.Point(1038, 24)
+        Me.AI_IKK_Tb.Margin = New System.Windows.Forms.Padding(5, 4, 5, 4)
+        Me.AI_IKK_Tb.Name = "AI_IKK_Tb"
+        Me.AI_IKK_Tb.ReadOnly = True
+        Me.AI_IKK_Tb.Size = New System.Drawing.Size(59, 25)
+        Me.AI_IKK_Tb.TabIndex = 45
+        Me.AI_IKK_Tb.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
         '表示チェック2Gb
         '
@@ -1594,8 +1594,8 @@ Partial Class PrineVanFrom
         Me.表示チェック1Gb.PerformLayout()
         Me.AI予測従来計算Tp.ResumeLayout(False)
         Me.AI予測従来計算Tp.PerformLayout()
-        Me.従来計算Cb.ResumeLayout(False)
-        Me.従来計算Cb.PerformLayout()
+        Me.従来計算Gb.ResumeLayout(False)
+        Me.従来計算Gb.PerformLayout()
         CType(Me.AI予測従来計算出荷先Dgv, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.AI予測従来計算アイテムDgv, System.ComponentModel.ISupportInitialize).EndInit()
         Me.PrineVan_Tc.ResumeLayout(False)

@@ -515,7 +515,7 @@ Partial Public Class PrineVanFrom
         End Try
     End Sub
 
-    Private Sub EI変更Tb_Click(sender As Object, e As EventArgs) Handles EI変更Tb.Click
+    Private Sub EI変更Bt_Click(sender As Object, e As EventArgs) Handles EI変更Bt.Click
         PrineVan_Tc.SelectedTab = PrineVan_Tc.TabPages("AI予測計算Tp")
     End Sub
 
@@ -529,8 +529,8 @@ Partial Public Class PrineVanFrom
             ' Controls.Find searches recursively, so text boxes nested in tab pages and group
             ' boxes are found. Names not found, or not TextBoxes, are skipped.
             Dim names As String() = New String() {
-            "AiInputIaiTextBox", "AiIa2TextBox", "AiInputIbTextBox", "AiIcTextBox", "AiInputIdTextBox", "AiIkkTextBox",
-            "AiInputEaiTextBox", "AiInputEa2TextBox", "AiInputEbTextBox", "AiEcTextBox", "AiInputEdTextBox", "AiInputEkkTextBox",
+            "AI_IAI_Tb", "AI_IA2_Tb", "AI_IB_Tb", "AI_IC_Tb", "AI_ID_Tb", "AI_IKK_Tb",
+            "AI_EAI_Tb", "AI_EA2_Tb", "AI_EB_Tb", "AI_EC_Tb", "AI_ED_Tb", "AI_EKK_Tb",
             "実_EAI_Tb", "実_EA2_Tb", "実_EB_Tb", "実_EC_Tb", "実_ED_Tb", "実_EKK_Tb",
             "実_IAI_Tb", "実_IA2_Tb", "実_IB_Tb", "実_IC_Tb", "実_ID_Tb", "実_IKK_Tb",
             "比_EAI_Tb", "比_EA2_Tb", "比_EB_Tb", "比_EC_Tb", "比_ED_Tb", "比_EKK_Tb",

@@ -32,10 +32,10 @@ Partial Public Class PrineVanFrom
 
     Private components As System.ComponentModel.IContainer
 
-    Friend WithEvents AiIcTextBox As TextBox
-    Friend WithEvents AiEcTextBox As TextBox
-    Friend WithEvents AiIa2TextBox As TextBox
-    Friend WithEvents AiIkkTextBox As TextBox
+    Friend WithEvents AI_IC_Tb As TextBox
+    Friend WithEvents AI_EC_Tb As TextBox
+    Friend WithEvents AI_IA2_Tb As TextBox
+    Friend WithEvents AI_IKK_Tb As TextBox
     Friend WithEvents 表示チェック2Gb As GroupBox
     Friend WithEvents Label6 As Label
     Friend WithEvents 抽出_出庫回数2Rb As RadioButton
@@ -82,5 +82,5 @@ Partial Public Class PrineVanFrom
     ''' <summary>
     ''' This control is declared As Button, so any Handles clause on it must use Button events.
     ''' </summary>
-    Friend WithEvents EI変更Tb As Button
+    Friend WithEvents EI変更Bt As Button
 End Class

@@ -178,18 +178,18 @@ Partial Public Class PrineVanFrom
         ' With no source data, the text boxes and matrix rows are cleared, but the matrix columns
         ' from the previous build are kept.
         If AI予測データDgv Is Nothing OrElse AI予測データDgv.Rows Is Nothing OrElse AI予測データDgv.Rows.Count = 0 Then
-            AiInputIaiTextBox.Text = ""
-            AiIa2TextBox.Text = ""
-            AiInputIbTextBox.Text = ""
-            AiIcTextBox.Text = ""
-            AiInputIdTextBox.Text = ""
-            AiIkkTextBox.Text = ""
-            AiInputEaiTextBox.Text = ""
-            AiInputEa2TextBox.Text = ""
-            AiInputEbTextBox.Text = ""
-            AiEcTextBox.Text = ""
-            AiInputEdTextBox.Text = ""
-            AiInputEkkTextBox.Text = ""
+            AI_IAI_Tb.Text = ""
+            AI_IA2_Tb.Text = ""
+            AI_IB_Tb.Text = ""
+            AI_IC_Tb.Text = ""
+            AI_ID_Tb.Text = ""
+            AI_IKK_Tb.Text = ""
+            AI_EAI_Tb.Text = ""
+            AI_EA2_Tb.Text = ""
+            AI_EB_Tb.Text = ""
+            AI_EC_Tb.Text = ""
+            AI_ED_Tb.Text = ""
+            AI_EKK_Tb.Text = ""
             AI予測EIQマトリクス表_複写Dgv.Rows.Clear()
             Return
         End If
@@ -205,39 +205,39 @@ Partial Public Class PrineVanFrom
         Next
 
         ' I1…I5 → I 側の各欄へ
-        AiInputIaiTextBox.Text = If(values.ContainsKey("I1"), values("I1"), "")
-        AiIa2TextBox.Text = If(values.ContainsKey("I2"), values("I2"), "")
-        AiInputIbTextBox.Text = If(values.ContainsKey("I3"), values("I3"), "")
-        AiIcTextBox.Text = If(values.ContainsKey("I4"), values("I4"), "")
-        AiInputIdTextBox.Text = If(values.ContainsKey("I5"), values("I5"), "")
+        AI_IAI_Tb.Text = If(values.ContainsKey("I1"), values("I1"), "")
+        AI_IA2_Tb.Text = If(values.ContainsKey("I2"), values("I2"), "")
+        AI_IB_Tb.Text = If(values.ContainsKey("I3"), values("I3"), "")
+        AI_IC_Tb.Text = If(values.ContainsKey("I4"), values("I4"), "")
+        AI_ID_Tb.Text = If(values.ContainsKey("I5"), values("I5"), "")
 
         ' E1…E5 → E 側の各欄へ
-        AiInputEaiTextBox.Text = If(values.ContainsKey("E1"), values("E1"), "")
-        AiInputEa2TextBox.Text = If(values.ContainsKey("E2"), values("E2"), "")
-        AiInputEbTextBox.Text = If(values.ContainsKey("E3"), values("E3"), "")
-        AiEcTextBox.Text = If(values.ContainsKey("E4"), values("E4"), "")
-        AiInputEdTextBox.Text = If(values.ContainsKey("E5"), values("E5"), "")
+        AI_EAI_Tb.Text = If(values.ContainsKey("E1"), values("E1"), "")
+        AI_EA2_Tb.Text = If(values.ContainsKey("E2"), values("E2"), "")
+        AI_EB_Tb.Text = If(values.ContainsKey("E3"), values("E3"), "")
+        AI_EC_Tb.Text = If(values.ContainsKey("E4"), values("E4"), "")
+        AI_ED_Tb.Text = If(values.ContainsKey("E5"), values("E5"), "")
 
         ' I1～5の計と、E1～5の計を計算してそれぞれのTextBoxに値を設定する
         '   I1..I5 の合計
         Dim sumI As Long = 0
         ' The sums are parsed back from the text boxes just filled, so they match the displayed
         ' values. A missing item leaves its box empty.
-        sumI += ToLongOrZero(AiInputIaiTextBox.Text)
-        sumI += ToLongOrZero(AiIa2TextBox.Text)
-        sumI += ToLongOrZero(AiInputIbTextBox.Text)
-        sumI += ToLongOrZero(AiIcTextBox.Text)
-        sumI += ToLongOrZero(AiInputIdTextBox.Text)
-        AiIkkTextBox.Text = sumI.ToString()
+        sumI += ToLongOrZero(AI_IAI_Tb.Text)
+        sumI += ToLongOrZero(AI_IA2_Tb.Text)
+        sumI += ToLongOrZero(AI_IB_Tb.Text)
+        sumI += ToLongOrZero(AI_IC_Tb.Text)
+        sumI += ToLongOrZero(AI_ID_Tb.Text)
+        AI_IKK_Tb.Text = sumI.ToString()
 
         '   E1..E5 の合計
         Dim sumE As Long = 0
-        sumE += ToLongOrZero(AiInputEaiTextBox.Text)
-        sumE += ToLongOrZero(AiInputEa2TextBox.Text)
-        sumE += ToLongOrZero(AiInputEbTextBox.Text)
-        sumE += ToLongOrZero(AiEcTextBox.Text)
-        sumE += ToLongOrZero(AiInputEdTextBox.Text)
-        AiInputEkkTextBox.Text = sumE.ToString()
+        sumE += ToLongOrZero(AI_EAI_Tb.Text)
+        sumE += ToLongOrZero(AI_EA2_Tb.Text)
+        sumE += ToLongOrZero(AI_EB_Tb.Text)
+        sumE += ToLongOrZero(AI_EC_Tb.Text)
+        sumE += ToLongOrZero(AI_ED_Tb.Text)
+        AI_EKK_Tb.Text = sumE.ToString()
 
         'AI予測EIQマトリクス表_複写Dgv を作成（ラジオボタンで選択した種類の値を配置）
 

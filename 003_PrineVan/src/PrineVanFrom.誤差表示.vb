@@ -166,7 +166,7 @@ Partial Public Class PrineVanFrom
                 ' of them without the others pairs the wrong boxes. The rank order is AI, A2, B,
                 ' C, D.
                 Dim actE() As String = {実_EAI_Tb.Text, 実_EA2_Tb.Text, 実_EB_Tb.Text, 実_EC_Tb.Text, 実_ED_Tb.Text}
-                Dim predE() As String = {AiInputEaiTextBox.Text, AiInputEa2TextBox.Text, AiInputEbTextBox.Text, AiEcTextBox.Text, AiInputEdTextBox.Text}
+                Dim predE() As String = {AI_EAI_Tb.Text, AI_EA2_Tb.Text, AI_EB_Tb.Text, AI_EC_Tb.Text, AI_ED_Tb.Text}
                 Dim errBoxesE() As System.Windows.Forms.TextBox = {比_EAI_Tb, 比_EA2_Tb, 比_EB_Tb, 比_EC_Tb, 比_ED_Tb}
                 For i As Integer = 0 To 4
                     Dim av As Double = toNumber(actE(i))
@@ -183,7 +183,7 @@ Partial Public Class PrineVanFrom
 
                 ' The I-side boxes follow the same positional pairing as the E side above.
                 Dim actI() As String = {実_IAI_Tb.Text, 実_IA2_Tb.Text, 実_IB_Tb.Text, 実_IC_Tb.Text, 実_ID_Tb.Text}
-                Dim predI() As String = {AiInputIaiTextBox.Text, AiIa2TextBox.Text, AiInputIbTextBox.Text, AiIcTextBox.Text, AiInputIdTextBox.Text}
+                Dim predI() As String = {AI_IAI_Tb.Text, AI_IA2_Tb.Text, AI_IB_Tb.Text, AI_IC_Tb.Text, AI_ID_Tb.Text}
                 Dim errBoxesI() As System.Windows.Forms.TextBox = {比_IAI_Tb, 比_IA2_Tb, 比_IB_Tb, 比_IC_Tb, 比_ID_Tb}
                 For i As Integer = 0 To 4
                     Dim av As Double = toNumber(actI(i))
@@ -200,7 +200,7 @@ Partial Public Class PrineVanFrom
                 ' 計算誤差比較（EK_誤差比、IK_誤差比）
                 Dim actEK As Double = toNumber(実_EKK_Tb.Text)
                 ' The EKK and IKK totals are compared one to one, outside the arrays.
-                Dim predEK As Double = toNumber(AiInputEkkTextBox.Text)
+                Dim predEK As Double = toNumber(AI_EKK_Tb.Text)
                 If actEK = 0R Then
                     比_EKK_Tb.Text = If(predEK = 0R, "0.00%", "N/A")
                 Else
@@ -208,7 +208,7 @@ Partial Public Class PrineVanFrom
                 End If
 
                 Dim actIK As Double = toNumber(実_IKK_Tb.Text)
-                Dim predIK As Double = toNumber(AiIkkTextBox.Text)
+                Dim predIK As Double = toNumber(AI_IKK_Tb.Text)
                 If actIK = 0R Then
                     比_IKK_Tb.Text = If(predIK = 0R, "0.00%", "N/A")
                 Else

@@ -80,7 +80,7 @@ Public Class PrineVanTests
         Click(f.AI予測と実計算比較移動Bt)
         Click(f.比較開始Bt)
         Assert.Equal("先にAI予測を実行してください。", Messages.Single())
-        Click(f.EI変更Tb)
+        Click(f.EI変更Bt)
         Predicted(f)
         Click(f.AI予測と実計算比較移動Bt)
         Assert.Same(f.AI予測と実計算比較Tp, f.PrineVan_Tc.SelectedTab)
@@ -104,7 +104,7 @@ Public Class PrineVanTests
         OnUi(Sub() f.抽出_PL2Rb.Checked = True)
         Assert.NotEqual(actual, f.実計算Dgv.Rows(0).Cells(1).Value)
 
-        Click(f.EI変更Tb)
+        Click(f.EI変更Bt)
         Assert.Same(f.AI予測計算Tp, f.PrineVan_Tc.SelectedTab)
 
         ' Building the calculation target again replaces T350_計算対象.
