@@ -7,7 +7,6 @@ Imports System.IO
 Imports System.Reflection.Emit
 Imports Microsoft.Office.Interop
 Imports PrineVan.AccessDbManager
-Imports Microsoft.Data
 Imports Microsoft.ML
 Imports Microsoft.ML.Data
 

@@ -498,7 +498,7 @@ Partial Public Class PrineVanFrom
 
 
     ''' <summary>
-    ''' 3.3.5.「予測計算」グループボックス内の全てのコントロールのEnabledプロパティを設定する
+    ''' 「予測計算」グループボックス内の全てのコントロールのEnabledプロパティを設定する
     ''' </summary>
     ''' <param name="enabled">書き込むEnabledの以下の値
     '''    <para>True ：使用可状態(デフォルト)</para>

@@ -8,7 +8,7 @@ Partial Public Class PrineVanFrom
     Inherits System.Windows.Forms.Form
 
     ' ============================================================
-    '  1. フィールド
+    '  フィールド
     ' ============================================================
     Private mlContext As MLContext
     ''' <summary>
@@ -79,8 +79,5 @@ Partial Public Class PrineVanFrom
     Friend WithEvents 実_IKK_Tb As TextBox
     Friend WithEvents 比較開始Bt As Button
     Friend WithEvents Label7 As Label
-    ''' <summary>
-    ''' This control is declared As Button, so any Handles clause on it must use Button events.
-    ''' </summary>
     Friend WithEvents EI変更Bt As Button
 End Class
