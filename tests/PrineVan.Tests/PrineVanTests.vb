@@ -95,6 +95,7 @@ Public Class PrineVanTests
         Assert.Equal(1L, CLng(Scalar(ModelDb, "SELECT COUNT(*) FROM T600_手計算 WHERE 行数 > 0")))
         Assert.Equal(CStr(Scalar(ModelDb, "SELECT E1 FROM T600_手計算")), f.実_EAI_Tb.Text)
         Assert.NotEqual("", f.比_EKK_Tb.Text)
+        Assert.NotEqual("", f.AI_EKK_Tb.Text)
         AssertColumnTotals(f.実計算Dgv)
         AssertColumnTotals(f.AI予測EIQマトリクス表_複写Dgv)
         Assert.Equal("縦計", f.誤差Dgv.Rows(5).Cells(0).Value)
@@ -106,6 +107,11 @@ Public Class PrineVanTests
 
         Click(f.EI変更Bt)
         Assert.Same(f.AI予測計算Tp, f.PrineVan_Tc.SelectedTab)
+
+        ' Opening the comparison again clears every value box, found by name.
+        Click(f.AI予測と実計算比較移動Bt)
+        Assert.Equal("", f.AI_EKK_Tb.Text)
+        Assert.Equal("", f.比_EKK_Tb.Text)
 
         ' Building the calculation target again replaces T350_計算対象.
         OnUi(Sub() 手集計.T350_計算対象作成())
