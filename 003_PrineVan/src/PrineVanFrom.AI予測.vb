@@ -6,9 +6,6 @@ Imports System.IO
 Partial Public Class PrineVanFrom
     Inherits System.Windows.Forms.Form
 
-    ' ===== ML.NET関連の変数 =====
-
-
     Private Sub 結果エクスポートBt_Click(sender As Object, e As EventArgs) Handles 結果エクスポートBt.Click
         結果エクスポート()
     End Sub

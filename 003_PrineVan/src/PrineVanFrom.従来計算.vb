@@ -14,8 +14,6 @@ Partial Public Class PrineVanFrom
         End Try
     End Sub
 
-    'Windows フォーム デザイナーで必要です。
-
     '-- 従来計算
 
     '【出荷先】 従来計算タブ `AIデータ化計算` フォームのボタンによる計算処理。
