@@ -48,19 +48,19 @@ Public Class E2_モデルデータ設定F
         モデルレコード数Chk2 = 0
 
         ベースE数 = ベースE数Tb.Text
-        ' The 0.5 and 1.5 factors are fixed here; for example, a base of 120 gives Min 60 and Max
-        ' 180.
-        Min出荷先数 = ベースE数 * 0.5
+        ' The factors are the fixed Min比率 0.5 and Max比率 1.5; for example, a base of 120 gives Min 60
+        ' and Max 180.
+        Min出荷先数 = ベースE数 * EMin比率
         Min出荷先数Tb.Text = Min出荷先数
 
-        Max出荷先数 = ベースE数 * 1.5
+        Max出荷先数 = ベースE数 * EMax比率
         Max出荷先数Tb.Text = Max出荷先数
 
         ベースI数 = ベースI数Tb.Text
-        Minアイテム数 = ベースI数 * 0.5
+        Minアイテム数 = ベースI数 * IMin比率
         Minアイテム数Tb.Text = Minアイテム数
 
-        Maxアイテム数 = ベースI数 * 1.5
+        Maxアイテム数 = ベースI数 * IMax比率
         Maxアイテム数Tb.Text = Maxアイテム数
 
         ' The range is Max - Min, which equals the base value; for example, 180 - 60 = 120.
