@@ -174,7 +174,7 @@ Partial Public Class PrineVanFrom
             If Single.TryParse(アイテム数Tb.Text, uiInputCount) Then
                 If predictions.ContainsKey("アイテム数") Then
                     ' 予測値が入力値と1以内の場合、入力値に補正
-                    If Math.Abs(predictions("アイテム数") - uiInputCount) <= 1.0F Then
+                    If Math.Abs(predictions("アイテム数") - uiInputCount) <= ITEM_TOLERANCE Then
                         predictions("アイテム数") = uiInputCount
                     End If
                 End If
