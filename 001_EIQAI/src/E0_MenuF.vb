@@ -11,9 +11,9 @@ Public Class E0_MenuF
         K1.EIQ分析AI化フォルダー作成() '　EIQ分析AI化フォルダー作成
         '-----------------------------------------------------------------------
         'Data Fileの最適化
-        Dim OTimeOut As Integer = 300
+        Dim 最適化サイズMB As Integer = 300
         ' This runs on every start, before T200テーブル確認 reads the model database.
-        AccessDbManager.Access最適化(K1.MyDB, OTimeOut)
+        AccessDbManager.Access最適化(K1.MyDB, 最適化サイズMB)
         'EIQ_AIモデル.accdb T200テーブルの状況確認
         T200テーブル確認()
     End Sub
