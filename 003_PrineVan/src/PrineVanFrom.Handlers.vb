@@ -350,8 +350,8 @@ Partial Public Class PrineVanFrom
         ' reads it.
         EiqAnalysisState.MyDB = Path.Combine(EiqAnalysisState.Dat保存Path, "EIQ_AIモデル.accdb")
 
-        Dim Com As Integer = 500 'バグ対策で500件毎にデータの削除箇所作成
-        AccessDbManager.Access最適化(EiqAnalysisState.MyDB, Com)
+        Dim 最適化サイズMB As Integer = 500 'バグ対策で500件毎にデータの削除箇所作成
+        AccessDbManager.Access最適化(EiqAnalysisState.MyDB, 最適化サイズMB)
         Try
 
             ' ML.NETコンテキスト初期化
